@@ -24,7 +24,7 @@ Partial Public Class FrmBill
                 Else
                     TestsToRequest = TestsToRequest + "|" + r.Cells(2).Value + "^G"
                 End If
-                actTest = GetTestsFromGroup(Mid(r.Cells(0).Value, 2, Len(r.Cells(0).Value)))
+                actTest = TestGroup.GetTestsFromGroup(Mid(r.Cells(0).Value, 2, Len(r.Cells(0).Value)))
                 Details = actTest.Split(",")
                 ' Groups are expanded three levels deep. A group found at the third level is
                 ' listed with ^G, but its own members are not added.
@@ -34,13 +34,13 @@ Partial Public Class FrmBill
                     If Group <> "" Then
                         If Mid(Group, 1, 1) = "G" Then
                             TestsToRequest = TestsToRequest & "|" & GetTestName(Group) & "^G"
-                            actTest = GetTestsFromGroup(Mid(Group, 2, Len(Group)))
+                            actTest = TestGroup.GetTestsFromGroup(Mid(Group, 2, Len(Group)))
                             Groupdetails = actTest.Split(",")
                             For Each GSG As String In Groupdetails
                                 If GSG <> "" Then
                                     If Mid(GSG, 1, 1) = "G" Then
                                         TestsToRequest = TestsToRequest & "|" & GetTestName(GSG) & "^G"
-                                        subact = GetTestsFromGroup(Mid(GSG, 2, Len(GSG)))
+                                        subact = TestGroup.GetTestsFromGroup(Mid(GSG, 2, Len(GSG)))
                                         subgroupdetails = subact.Split(",")
                                         For Each SUBG As String In subgroupdetails
                                             If SUBG <> "" Then

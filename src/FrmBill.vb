@@ -53,12 +53,12 @@ Partial Public Class FrmBill
     ''' The server and port are read from mdiform once, when this form is constructed. Changing them
     ''' later affects only forms opened after the change.
     ''' </summary>
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     ''' <summary>
     ''' A MySQL connection holds only one open data reader at a time. A second connection lets
     ''' another command run while a reader on the first is still open.
     ''' </summary>
-    Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+    Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim read As MySqlDataReader
 
     Dim raw() As String

@@ -3,7 +3,7 @@ Imports MySql.Data.MySqlClient
 
 Public Class FrmDrList
     Private Query As String
-    Private cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<password>;database=scanning")
+    Private cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Private read As MySqlDataReader
     Private da As MySqlDataAdapter
     Private DT As New DataTable

@@ -604,11 +604,11 @@ Public Class FrmPayments
                 ' A name without "xlsx" gets ".xlsx" added, so the saved file is always in xlsx
                 ' form.
                 If save.FileName.Contains("xlsx") Then
-                    Dim fi As New IO.FileInfo(save.FileName)
+                    Dim fi As New System.IO.FileInfo(save.FileName)
                     pck.SaveAs(fi)
                     MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
                 Else
-                    Dim fi As New IO.FileInfo(save.FileName & ".xlsx")
+                    Dim fi As New System.IO.FileInfo(save.FileName & ".xlsx")
                     pck.SaveAs(fi)
                     MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
                 End If

@@ -55,7 +55,7 @@ Partial Public Class FrmStatements
             If DataGridView1.Rows(x).DefaultCellStyle.BackColor = Color.DimGray Then
                 xFont = New XFont(vFontname, vFontSize, XFontStyle.Bold)
                 ScanRect = New XRect(25, yPos - 10, 780, 15)
-                vBrush = New XSolidBrush(Color.LightGray)
+                vBrush = New XSolidBrush(XColors.LightGray)
                 xGraph.DrawRectangle(Pens.Silver, vBrush, ScanRect)
                 ' Only the first DimGray row becomes one line joining cells 0 to 4. Later DimGray
                 ' rows fall through to per-column drawing.
@@ -68,13 +68,13 @@ Partial Public Class FrmStatements
             ElseIf DataGridView1.Rows(x).DefaultCellStyle.BackColor = Color.AliceBlue Then
                 xFont = New XFont(vFontname, vFontSize, XFontStyle.Bold)
                 ScanRect = New XRect(25, yPos - 10, 780, 15)
-                vBrush = New XSolidBrush(Color.AliceBlue)
+                vBrush = New XSolidBrush(XColors.AliceBlue)
                 xGraph.DrawRectangle(Pens.Silver, vBrush, ScanRect)
                 PdfText = ""
             ElseIf DataGridView1.Rows(x).DefaultCellStyle.BackColor = Color.Beige Then
                 xFont = New XFont(vFontname, vFontSize, XFontStyle.Regular)
                 ScanRect = New XRect(25, yPos - 10, 780, 15)
-                vBrush = New XSolidBrush(Color.Beige)
+                vBrush = New XSolidBrush(XColors.Beige)
                 xGraph.DrawRectangle(Pens.Silver, vBrush, ScanRect)
                 PdfText = ""
             Else
@@ -182,16 +182,6 @@ Partial Public Class FrmStatements
             GC.Collect()
         End Try
     End Sub
-    ''' <summary>
-    ''' Returns enough spaces to pad Value to sLen characters. vSpace("AB", 5) gives three spaces,
-    ''' and a Value of sLen characters or more gives an empty string.
-    ''' </summary>
-    Function vSpace(ByVal Value As String, ByVal sLen As Integer) As String
-        vSpace = ""
-        For i As Integer = 1 To sLen - Len(Value)
-            vSpace = vSpace & " "
-        Next
-    End Function
 
     Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Resets the form-level row index before printing. The For loop in PDFStatment declares
@@ -228,3 +218,17 @@ Partial Public Class FrmStatements
     End Sub
 
 End Class
+
+' vSpace pads the printed columns of the statements and of customer1's text bill.
+Module TextPadding
+    ''' <summary>
+    ''' Returns enough spaces to pad Value to sLen characters. vSpace("AB", 5) gives three spaces,
+    ''' and a Value of sLen characters or more gives an empty string.
+    ''' </summary>
+    Function vSpace(ByVal Value As String, ByVal sLen As Integer) As String
+        vSpace = ""
+        For i As Integer = 1 To sLen - Len(Value)
+            vSpace = vSpace & " "
+        Next
+    End Function
+End Module

@@ -1,6 +1,6 @@
 Imports MySql.Data.MySqlClient
 Public Class FrmUsers
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=DB_PASSWORD_PLACEHOLDER;database=scanning")
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim Query As String
     Dim read As MySqlDataReader
     Dim da As MySqlDataAdapter

@@ -7,7 +7,7 @@ Public Class SMSStatus
     Public SMSBillNo As String
     Dim SMSFormat As String
     Dim Query As String
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim read As MySqlDataReader
 
     Private Function GenerateSMSFormat(ByVal BillNumber As String) As String

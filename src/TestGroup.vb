@@ -5,11 +5,11 @@ Imports MySql.Data.MySqlClient
 ''' cn1, closes it on success and disposes it in Finally. Only MySqlException is caught.
 ''' </summary>
 Public Class TestGroup
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<db-password>;database=scanning")
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     ''' <summary>
     ''' Second connection for lookups made while a reader on cn is open; see LoadTestList.
     ''' </summary>
-    Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<db-password>;database=scanning")
+    Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim Query As String
     Dim Query1 As String
     Dim read, read1 As MySqlDataReader

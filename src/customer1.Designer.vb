@@ -110,7 +110,7 @@ Partial Class customer1
     Dim Query As String
     Dim KeySender As TextBox
     Dim NextKey As TextBox
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<DB_PASSWORD>;database=scanning")
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim read As MySqlDataReader
 
     Public NewSample As String

@@ -10,7 +10,7 @@ Public Class frmHistory
     Private Sub LblCid_TextChanged(sender As System.Object, e As System.EventArgs) Handles LblCid.TextChanged
         Dim OldDate As DateTime
         DGW1.Rows.Clear()
-        Dim Conn As MySqlConnection = New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<password>;database=scanning")
+        Dim Conn As MySqlConnection = New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
         Dim OldBill As String = ""
         Try
             Conn.Open()

@@ -3,7 +3,7 @@ Imports Spire.Pdf
 Imports Spire.Pdf.Graphics
 Public Class frmPDFProcess
     Private Query1 As String
-    Private cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=<password>;database=scanning")
+    Private cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Private read1 As MySqlDataReader
     Dim Header As System.IO.MemoryStream
     Dim Footer As System.IO.MemoryStream

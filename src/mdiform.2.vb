@@ -38,10 +38,10 @@ Partial Public Class mdiform
 
         ' All four connections share the server and port read above. Only cn is opened in this
         ' method.
-        cn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
-        cn1 = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+        cn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
+        cn1 = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
         CnWeb = New MySqlConnection("server=203.0.113.10 ;Port=" & MySQLPort & ";user id=YOUR_WEB_USER;password=YOUR_WEB_PASSWORD;database=YOUR_WEB_DATABASE")
-        CBCcn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+        CBCcn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
 
         Dim arr(2) As String
         ' Settings are stored as Item/Value rows. Item names must match exactly after trimming,

@@ -152,7 +152,7 @@ Partial Public Class mdiform
                         'For local connection
                         myProcess.StartInfo.FileName = "mysqldump.exe"
                         myProcess.StartInfo.WorkingDirectory = Application.StartupPath
-                        myProcess.StartInfo.Arguments = "--host=" + IPAddress + " --port=" + MySQLPort + " --user=laboratory --password=DB_PASSWORD_PLACEHOLDER  " + ClientID + " -r """ + outfilename + """"
+                        myProcess.StartInfo.Arguments = "--host=" + IPAddress + " --port=" + MySQLPort + " --user=laboratory --password=YOUR_PASSWORD  " + ClientID + " -r """ + outfilename + """"
 
                         myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                         myProcess.Start()
@@ -171,7 +171,7 @@ Partial Public Class mdiform
                     'For local connection
                     myProcess.StartInfo.FileName = "mysqldump.exe"
                     myProcess.StartInfo.WorkingDirectory = Application.StartupPath
-                    myProcess.StartInfo.Arguments = "--host=" + IPAddress + " --port=" + MySQLPort + " --user=laboratory --password=DB_PASSWORD_PLACEHOLDER  " + ClientID + " -r """ + outfilename + """"
+                    myProcess.StartInfo.Arguments = "--host=" + IPAddress + " --port=" + MySQLPort + " --user=laboratory --password=YOUR_PASSWORD  " + ClientID + " -r """ + outfilename + """"
 
                     myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
                     myProcess.Start()

@@ -132,7 +132,7 @@ Partial Public Class tech
 
             If mdiform.AutoCBC = "yes" Then
                 'CBC
-                Dim myCBCDB As New MySqlConnection("server=" + mdiform.IPAddress + ";Port=" + mdiform.MySQLPort + ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+                Dim myCBCDB As New MySqlConnection("server=" + mdiform.IPAddress + ";Port=" + mdiform.MySQLPort + ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
                 Try
                     Dim rcbc As MySqlDataReader
                     myCBCDB.Open()

@@ -240,7 +240,7 @@ Partial Public Class tech
         lblStatus.Visible = False
         ' Status "7" is written for TxtSid.Text whichever branch ran above, including when the
         ' network check failed.
-        UpdateStatus(TxtSid.Text, "7")
+        UpdateBill(TxtSid.Text, "7")
         BtnSms.Enabled = True
         Button1.Enabled = True
         Cursor = Cursors.Arrow
@@ -322,7 +322,7 @@ Partial Public Class tech
     ''' As a result, btnPrint keeps its previous state for statuses other than 3, 6, 6a and 7, and
     ''' for status 3 when PrintLock is neither "yes" nor "no".
     ''' </summary>
-    Public Sub LoadRptStatus()
+    Public Sub LoadStatus()
         Button7.Enabled = True
         BtnUpload.Enabled = False
         Button3.Enabled = False

@@ -171,7 +171,7 @@ Partial Public Class tech
     End Sub
 
     Private Sub btnOther_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOther.Click
-        With OtherTests
+        With frmResults
             .WindowState = FormWindowState.Normal
             .Show()
             .TxtBill.Text = TxtSid.Text

@@ -280,7 +280,7 @@ Partial Public Class tech
     End Sub
     Public Function SetEmailID() As String
 
-        Dim ServerCn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+        Dim ServerCn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
 
         Try
             ServerCn.Open()
@@ -365,7 +365,7 @@ Partial Public Class tech
             SetEmailID()
 
 
-            Dim ServerCn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_DB_PASSWORD;database=scanning")
+            Dim ServerCn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
             Dim Query As String
 
             Try

@@ -8,7 +8,7 @@ Partial Public Class tech
 
     Private Sub UpLoadPdf()
 
-        Dim md5Crypt As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
+        Dim md5Crypt As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
 
         Dim ByteArray As Byte() = System.Text.Encoding.ASCII.GetBytes(TxtSid.Text)
         Dim HashBytes As Byte() = md5Crypt.ComputeHash(ByteArray)
@@ -57,7 +57,7 @@ Partial Public Class tech
                 Dim postBytes As Byte() = Encoding.UTF8.GetBytes(temvar)
                 Dim Arrayres As Byte() = Encoding.UTF8.GetBytes(temvar)
                 Dim arraydown As Byte() = webcln1.UploadData(uriStr1, "POST", postBytes)
-                Dim respStr As String = Text.Encoding.Default.GetString(arraydown)
+                Dim respStr As String = System.Text.Encoding.Default.GetString(arraydown)
                 If respStr = "File Saved" Then
                     UploadStatus = True
                 ElseIf respStr = "Expired" Then

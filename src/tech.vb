@@ -95,9 +95,9 @@ Partial Public Class tech
     Dim CultureEnd As Integer
     Dim BiogramStart As Integer
 
-    Dim TechSign As IO.MemoryStream
-    Dim Header As IO.MemoryStream
-    Dim Footer As IO.MemoryStream
+    Dim TechSign As System.IO.MemoryStream
+    Dim Header As System.IO.MemoryStream
+    Dim Footer As System.IO.MemoryStream
     Dim TechDetails As String
     Public vPLT As String
     Public vLym As String
