@@ -1,0 +1,70 @@
+Imports MySql.Data.MySqlClient
+
+''' <summary>
+''' Application Settings: lists the Settings Item/Value rows that mdiform.LoadSettings reads and
+''' writes the grid's edits back through a bound DataTable.
+''' </summary>
+Public Class FrmSettings
+    Dim Query As String
+    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
+    Dim da As MySqlDataAdapter
+    Dim DT As New DataTable
+    Dim dataChanged As Boolean = False
+
+    Private Sub FrmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        MdiParent = mdiform
+        Me.Left = 0
+        Me.Top = 0
+        DT.Clear()
+        da = Nothing
+        DT.Columns.Clear()
+        DGW1.DataSource = DT
+        Query = "SELECT * FROM `" & mdiform.ClientID & "`.`Settings` ORDER BY `Item`;"
+        Try
+            cn.Open()
+            Dim cmdr As New MySqlCommand(Query, cn)
+            da = New MySqlDataAdapter(cmdr)
+            da.Fill(DT)
+            ' The builder gives da the INSERT, UPDATE and DELETE commands that Save uses.
+            Dim scb As New MySqlCommandBuilder(da)
+            DGW1.AutoGenerateColumns = True
+            DGW1.DataSource = DT
+            DGW1.Refresh()
+            DGW1.Columns("Item").Width = 250
+            DGW1.Columns("Value").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
+            cn.Close()
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message,
+               "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+        dataChanged = False
+    End Sub
+
+    Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        Try
+            DGW1.EndEdit()
+            da.Update(DT)
+            MsgBox("Data saved Successfully")
+            dataChanged = False
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message,
+                          "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
+
+    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
+        If dataChanged Then
+            If MsgBox("Do You Want To Close Without Saving ?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Me.Close()
+            End If
+        Else
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub DGW1_CellValueChanged(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DGW1.CellValueChanged
+        dataChanged = True
+    End Sub
+End Class
