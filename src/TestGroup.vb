@@ -575,7 +575,7 @@ Public Class TestGroup
 
     End Sub
 
-    Private Sub DgwTests_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub DgwTests_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DgwTests.KeyDown
         If e.KeyCode = Keys.Escape Then
             DgwTests.Visible = False
             TxtTests.Text = ""
