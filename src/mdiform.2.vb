@@ -36,11 +36,10 @@ Partial Public Class mdiform
             End If
         End If
 
-        ' All four connections share the server and port read above. Only cn is opened in this
-        ' method.
+        ' These three connections share the server and port read above. Only cn is opened in this
+        ' method. CnWeb is built from the Client row below.
         cn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
         cn1 = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
-        CnWeb = New MySqlConnection("server=203.0.113.10 ;Port=" & MySQLPort & ";user id=YOUR_WEB_USER;password=YOUR_WEB_PASSWORD;database=YOUR_WEB_DATABASE")
         CBCcn = New MySqlConnection("server=" & IPAddress & ";Port=" & MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
 
         Dim arr(2) As String
@@ -197,6 +196,7 @@ Partial Public Class mdiform
                     LabTel = Trim(read!Phone)
                 Loop
             End If
+            CnWeb = New MySqlConnection("server=" & WebServer & ";Port=" & MySQLPort & ";user id=" & WebUid & ";password=" & WebPwd & ";database=" & WebDB)
             ' Level "1" is the most restricted, and only "3" enables accounting. Any other value
             ' leaves the menus as they are. At every level the CBC listen menu is hidden and
             ' activity logs are disabled.

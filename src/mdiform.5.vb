@@ -98,4 +98,142 @@ Partial Public Class mdiform
             MsgBox("No valid License found. Please contact customer support to activate the License")
         End If
     End Sub
+
+    ''' <summary>
+    ''' Takes what the analyser sent: CbcPort's data when the port is open, else what is already in
+    ''' readBuffer. A Mindray result message (HL7 v2, VT ... FS CR) is stored once it is whole: the OBR
+    ''' sample number (the bill number) into mispa.Sample and each numeric OBX value into mispa.tests.
+    ''' </summary>
+    Private Sub CBCTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBCTimer.Tick
+        If comOpen Then
+            ByteToRead = CbcPort.BytesToRead
+            If ByteToRead > 0 Then readBuffer = CbcPort.ReadExisting()
+        End If
+        totalBuffer &= readBuffer
+        readBuffer = String.Empty
+        byteEnd = {ChrW(11), ChrW(28), ChrW(13)}
+        Bytenumber = InStr(totalBuffer, byteEnd(1) & byteEnd(2))
+        If Bytenumber = 0 Then Exit Sub
+        Dim msg As String = Mid(totalBuffer, 1, Bytenumber - 1)
+        totalBuffer = Mid(totalBuffer, Bytenumber + 2)
+        msg = Mid(msg, InStr(msg, byteEnd(0)) + 1)
+        Dim seq As String = ""
+        Dim n As Integer = 0
+        Try
+            CBCcn.Open()
+            For Each seg As String In msg.Split(byteEnd(2))
+                Dim f() As String = seg.Split("|"c)
+                If f(0) = "OBR" AndAlso f.Length > 3 Then
+                    ' A sample sent again replaces its earlier values.
+                    seq = f(3)
+                    CBCQuery = "DELETE FROM `mispa`.`tests` WHERE `SEQ`=@seq; INSERT INTO `mispa`.`Sample` (`SEQ`, `SID`, `PID`, `Date`) VALUES (@seq, @seq, @seq, NOW());"
+                    Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(CBCQuery, CBCcn)
+                    cmd.Parameters.AddWithValue("@seq", seq)
+                    cmd.ExecuteNonQuery()
+                ElseIf f(0) = "OBX" AndAlso f.Length > 8 AndAlso seq <> "" AndAlso f(2) = "NM" Then
+                    CBCQuery = "INSERT INTO `mispa`.`tests` (`SEQ`, `TestName`, `TestCode`, `Value`, `Unit`, `Range`, `Flag`, `Order`) VALUES (@seq, @code, @code, @value, @unit, @range, @flag, @order);"
+                    Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(CBCQuery, CBCcn)
+                    cmd.Parameters.AddWithValue("@seq", seq)
+                    cmd.Parameters.AddWithValue("@code", Mid(f(3), InStr(f(3), "^") + 1).Split("^"c)(0))
+                    cmd.Parameters.AddWithValue("@value", f(5))
+                    cmd.Parameters.AddWithValue("@unit", f(6))
+                    cmd.Parameters.AddWithValue("@range", f(7))
+                    cmd.Parameters.AddWithValue("@flag", f(8))
+                    cmd.Parameters.AddWithValue("@order", Val(f(1)))
+                    n += cmd.ExecuteNonQuery()
+                End If
+            Next
+            CBCcn.Close()
+            CBCStat.Text = CBCMake & " CBC : Sample " & seq & " received, " & n & " values"
+            CBCStat.Visible = True
+        Catch myerror As MySql.Data.MySqlClient.MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            CBCcn.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Backup Settings: the backup is written into the folder chosen here when the program closes.
+    ''' </summary>
+    Private Sub CreateDataStructureToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreateDataStructureToolStripMenuItem.Click
+        Dim fbd As New FolderBrowserDialog
+        fbd.Description = "Select the Backup Folder"
+        fbd.SelectedPath = My.Settings.BackupFolder
+        If fbd.ShowDialog() = DialogResult.OK Then
+            My.Settings.BackupFolder = fbd.SelectedPath.TrimEnd("\"c) & "\"
+            My.Settings.Save()
+            MsgBox("Backup Folder : " & My.Settings.BackupFolder)
+        End If
+    End Sub
+
+    Private Sub EditDefaultValuesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditDefaultValuesToolStripMenuItem.Click
+        With FrmDrList
+            .WindowState = FormWindowState.Normal
+            .Show()
+            .BringToFront()
+            .Text = "DefaultValues"
+        End With
+    End Sub
+
+    Private Sub Locations_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Locations.Click
+        With FrmDrList
+            .WindowState = FormWindowState.Normal
+            .Show()
+            .BringToFront()
+            .Text = "Location"
+        End With
+    End Sub
+
+    Private Sub HideCalendar_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HideCalendar.CheckedChanged
+        Calendar1.Visible = Not HideCalendar.Checked
+    End Sub
+
+    Private Sub HidePrinted_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HidePrinted.CheckedChanged
+        PopulateTree()
+    End Sub
+
+    Private Sub ThisDayName_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThisDayName.TextChanged
+        PopulateTree()
+    End Sub
+
+    Private Sub dailycollection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dailycollection.Click
+        With FrmStatements
+            .WindowState = FormWindowState.Normal
+            .Show()
+            .BringToFront()
+        End With
+    End Sub
+
+    Private Sub ProcessPDFFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProcessPDFFileToolStripMenuItem.Click
+        With frmPDFProcess
+            .WindowState = FormWindowState.Normal
+            .Show()
+            .BringToFront()
+        End With
+    End Sub
+
+    Private Sub PaymentsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PaymentsToolStripMenuItem.Click
+        With FrmPayments
+            .WindowState = FormWindowState.Normal
+            .Show()
+            .BringToFront()
+        End With
+    End Sub
+
+    Private Sub ExtendLicense1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExtendLicense1.Click
+        ExtendLicense()
+    End Sub
+
+    Private Sub Label5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label5.Click
+
+    End Sub
+
+    Private Sub LicPanel_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles LicPanel.Paint
+
+    End Sub
+
+    Private Sub MenuStrip1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MenuStrip1.KeyPress
+
+    End Sub
 End Class

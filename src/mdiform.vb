@@ -167,4 +167,39 @@ Partial Public Class mdiform
     Dim LogQuery As String
     Dim LogRead As MySqlDataReader
 
+    ''' <summary>
+    ''' EXPORT PRICE LIST: every test and group with its code and rate into an Excel sheet.
+    ''' </summary>
+    Private Sub EXPORTPRICELISTToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EXPORTPRICELISTToolStripMenuItem.Click
+        Dim dtPrice As New DataTable
+        Query = "SELECT `Code`, `Name`, `Rate`, `Type` FROM `" & ClientID & "`.`TestsNGroups` ORDER BY `Type`, `Name`;"
+        Try
+            cn.Open()
+            Dim da As New MySqlDataAdapter(New MySqlCommand(Query, cn))
+            da.Fill(dtPrice)
+            cn.Close()
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            Exit Sub
+        Finally
+            cn.Dispose()
+        End Try
+        Dim save As New SaveFileDialog()
+        save.Filter = "Excel  File (*.xlsx)|*.xlsx|All files (*.*)|*.*"
+        save.Title = "SELECT EXCEL FILE NAME AND PATH"
+        save.DefaultExt = "xlsx"
+        save.FileName = "PriceList-" & Format(Now, "dd-MMM-yyyy") & ".xlsx"
+        If save.ShowDialog() = DialogResult.OK Then
+            Using pck As New ExcelPackage()
+                Dim ws As ExcelWorksheet = pck.Workbook.Worksheets.Add("Price List")
+                ws.Cells("A1").LoadFromDataTable(dtPrice, True, TableStyles.Medium2)
+                ws.Row(1).Style.Font.Bold = True
+                ws.Column(3).Style.Numberformat.Format = "0.00"
+                ws.Cells.AutoFitColumns()
+                pck.SaveAs(New FileInfo(save.FileName))
+            End Using
+            MsgBox("Price List Exported Successfully", MsgBoxStyle.Information)
+        End If
+    End Sub
+
 End Class

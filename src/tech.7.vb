@@ -8,7 +8,7 @@ Partial Public Class tech
 
     Dim sQuery(35, 1) As String
     Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
-    Dim cnWeb As New MySqlConnection("server=203.0.113.10;user id=YOUR_USER;password=YOUR_PASSWORD;database=YOUR_DATABASE")
+    Dim cnWeb As New MySqlConnection("server=" & mdiform.WebServer & ";Port=" & mdiform.MySQLPort & ";user id=" & mdiform.WebUid & ";password=" & mdiform.WebPwd & ";database=" & mdiform.WebDB)
     Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim DT As New DataTable
     Public EmailID As String = ""
