@@ -198,4 +198,96 @@ Partial Public Class FrmStatements
             cn.Dispose()
         End Try
     End Sub
+    ''' <summary>
+    ''' Totals the bills of the date range per doctor (Bill.Doctor), cancelled bills left out. The
+    ''' summary gives one row per doctor with its bill count; the detailed form lists each doctor's
+    ''' bills followed by a Beige subtotal row. A doctor chosen in cboParty limits the rows to that
+    ''' doctor; with no filter the list is rebuilt from the names returned, as in LoadTestsWise.
+    ''' </summary>
+    Private Sub LoadAgentWise()
+        Dim total As Decimal, discount As Decimal, received As Decimal, bills As Integer
+        Dim dTotal As Decimal, dDiscount As Decimal, dReceived As Decimal, Doctor As String = Nothing
+        DataGridView1.Rows.Clear()
+        If cboParty.Text = "" Then cboParty.Items.Clear()
+        Try
+            cn.Open()
+            If Not chkDetailed.Checked Then
+                Query = "SELECT `Doctor`, count(`BillNo`) as `Bills`, sum(`Amount`) as `Amount`, sum(`Discount`) as `Discount`, "
+                Query += " sum(IFNULL((Select `Recieved` + IFNULL(`Card`,0) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) as `Received` "
+                Query += " FROM `" + mdiform.ClientID + "`.`bill` where date(`Date`) between date(@fromDate) and date(@toDate) and `status` <>'-1' group by `Doctor` order by `Doctor`;"
+            Else
+                Query = "SELECT date(`Date`) as `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
+                Query += " IFNULL((Select `Recieved` + IFNULL(`Card`,0) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query += " FROM `" + mdiform.ClientID + "`.`bill` where date(`Date`) between date(@fromDate) and date(@toDate) and `status` <>'-1' order by `Doctor`, `BillNo`;"
+            End If
+            Dim cmd As New MySqlCommand(Query, cn)
+            cmd.Parameters.AddWithValue("@fromDate", Format(DtpFromDate.Value, "yyyy-MM-dd"))
+            cmd.Parameters.AddWithValue("@toDate", Format(DtpToDate.Value, "yyyy-MM-dd"))
+            read = cmd.ExecuteReader
+
+            If read.HasRows = True Then
+                raw = {"AGENT", "WISE", "FROM : " + Format(DtpFromDate.Value, "dd-MMM-yyyy"), " " & "TO: " + Format(DtpToDate.Value, "dd-MMM-yyyy")}
+                DataGridView1.Rows.Add(raw)
+                DataGridView1.Rows(0).DefaultCellStyle.BackColor = Color.DimGray
+                DataGridView1.Rows(0).DefaultCellStyle.ForeColor = Color.White
+                DataGridView1.Rows(0).DefaultCellStyle.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+                If Not chkDetailed.Checked Then
+                    raw = {"", "", "Doctor Name", "Bills", "Bill Amount", "Discount", "Received", "Balance"}
+                Else
+                    raw = {"Date", "BillNo", "Patient Name", "Doctor Name", "Bill Amount", "Discount", "Received", "Balance"}
+                End If
+                DataGridView1.Rows.Add(raw)
+                DataGridView1.Rows(1).DefaultCellStyle.BackColor = Color.AliceBlue
+                DataGridView1.Rows(1).DefaultCellStyle.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+
+                While read.Read
+                    ' Doctor names match apart from letter case, as in LoadPending.
+                    If cboParty.Text = "" Or read("Doctor").ToString.ToUpper = cboParty.Text.ToUpper Then
+                        If cboParty.Text = "" And Not cboParty.Items.Contains(read("Doctor").ToString) Then cboParty.Items.Add(read("Doctor").ToString)
+                        If Not chkDetailed.Checked Then
+                            raw = {"", "", read("Doctor").ToString, read("Bills"), read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
+                            bills += read("Bills")
+                        Else
+                            ' Bills come ordered by doctor, so a new name closes the last doctor's subtotal.
+                            If Doctor IsNot Nothing AndAlso Doctor.ToUpper <> read("Doctor").ToString.ToUpper Then
+                                AgentSubTotal(Doctor, dTotal, dDiscount, dReceived)
+                                dTotal = 0 : dDiscount = 0 : dReceived = 0
+                            End If
+                            Doctor = read("Doctor").ToString
+                            raw = {Format(read("Date"), "dd-MMM-yyyy"), read("BillNo"), read("Name").ToString, Doctor, read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
+                            dTotal += read("Amount") : dDiscount += read("Discount") : dReceived += read("Received")
+                        End If
+                        total += read("Amount")
+                        discount += read("Discount")
+                        received += read("Received")
+                        DataGridView1.Rows.Add(raw)
+                    End If
+                End While
+                If Doctor IsNot Nothing Then AgentSubTotal(Doctor, dTotal, dDiscount, dReceived)
+
+                If Not chkDetailed.Checked Then
+                    raw = {"", "", "TOTAL : ", bills, total, discount, received, total - discount - received}
+                Else
+                    raw = {"", "", "", "TOTAL : ", total, discount, received, total - discount - received}
+                End If
+                DataGridView1.Rows.Add(raw)
+                DataGridView1.Rows(DataGridView1.Rows.Count() - 1).DefaultCellStyle.BackColor = Color.AliceBlue
+                DataGridView1.Rows(DataGridView1.Rows.Count() - 1).DefaultCellStyle.Font = New Font("Microsoft Sans Serif", 10, FontStyle.Bold)
+            End If
+            read.Close()
+            cn.Close()
+        Catch myerror As MySqlException
+            MessageBox.Show("Cannot connect to database: " + myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
+        Finally
+            cn.Dispose()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Adds one doctor's subtotal row to the detailed AGENT WISE report.
+    ''' </summary>
+    Private Sub AgentSubTotal(Doctor As String, total As Decimal, discount As Decimal, received As Decimal)
+        raw = {"", "", "", Doctor, total, discount, received, total - discount - received}
+        DataGridView1.Rows.Add(raw)
+        DataGridView1.Rows(DataGridView1.Rows.Count() - 1).DefaultCellStyle.BackColor = Color.Beige
+    End Sub
 End Class

@@ -10,6 +10,21 @@ Partial Public Class FrmStatements
     Dim formLoaded As Boolean
 
     ''' <summary>
+    ''' Sets the connection and the print font from the report settings, starts both dates on
+    ''' today, then opens the DAILY STATEMENT once formLoaded lets the views run.
+    ''' </summary>
+    Private Sub FrmStatements_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.MdiParent = mdiform
+        cn = New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
+        FontName = mdiform.rptFontname
+        FontSize = mdiform.rptFontsize
+        DtpFromDate.Value = Now.Date
+        DtpToDate.Value = Now.Date
+        formLoaded = True
+        cboType.SelectedIndex = 0
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds the grid as a title row, a header row, one row per payment in the date range, and a
     ''' TOTAL row. Nothing at all is added when the range holds no payments.
     ''' </summary>
@@ -225,7 +240,7 @@ Partial Public Class FrmStatements
     ''' <summary>
     ''' formLoaded keeps the list changes made during form setup from running queries.
     ''' </summary>
-    Private Sub cboType_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboType.SelectedIndexChanged
         If formLoaded Then
             If cboType.Text = "DAILY STATEMENT" Then
                 ' Every view starts with the filter cleared, so the first load shows all rows.
@@ -354,7 +369,7 @@ Partial Public Class FrmStatements
     ''' Reloads the current view with the current dates and filter, without refilling the filter
     ''' list. CANCELLED BILLS always clears the filter first.
     ''' </summary>
-    Private Sub BtnView_Click(sender As Object, e As EventArgs)
+    Private Sub BtnView_Click(sender As Object, e As EventArgs) Handles BtnView.Click
         If formLoaded Then
             If cboType.Text = "DAILY STATEMENT" Then
                 LoadDailySTT()

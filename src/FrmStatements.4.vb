@@ -165,7 +165,7 @@ Partial Public Class FrmStatements
         MsgBox("File Saved to - " & My.Computer.FileSystem.SpecialDirectories.Desktop)
 
     End Sub
-    Private Sub BtnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExport.Click
         PDFStatment()
     End Sub
     ''' <summary>
@@ -183,7 +183,7 @@ Partial Public Class FrmStatements
         End Try
     End Sub
 
-    Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
         ' Resets the form-level row index before printing. The For loop in PDFStatment declares
         ' its own x, so exporting does not change this field.
         x = 0
@@ -203,14 +203,14 @@ Partial Public Class FrmStatements
             Return False ' Failure
         End Try
     End Function
-    Private Sub cboParty_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cboParty_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboParty.SelectedIndexChanged
 
     End Sub
-    Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub Panel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Panel1.Paint
 
     End Sub
 
-    Private Sub chkDetailed_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkDetailed_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkDetailed.CheckedChanged
         ' Reruns the view so the grid matches the detailed setting before any export or print.
         BtnView.PerformClick()
 

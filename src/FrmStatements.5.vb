@@ -21,7 +21,7 @@ Partial Public Class FrmStatements
     ''' Prints one page per call, starting at grid row x. x keeps its value between pages of a job,
     ''' which is how each page continues where the last one stopped.
     ''' </summary>
-    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         PageNumber += 1
 
@@ -151,11 +151,11 @@ Partial Public Class FrmStatements
         Next
     End Sub
 
-    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
 
-    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         ' A bill opens only from column 1, only when that cell holds a positive number, and only
         ' in detailed mode.
         If DataGridView1.CurrentCell.ColumnIndex = 1 And Val(DataGridView1.CurrentCell.Value) > 0 Then
@@ -166,7 +166,7 @@ Partial Public Class FrmStatements
             End If
         End If
     End Sub
-    Private Sub btnXL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnXL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXL.Click
 
         Dim epk = New ExcelPackage
         epk.Workbook.Properties.Author = "Northwind Tech"
@@ -289,7 +289,7 @@ Partial Public Class FrmStatements
         End If
 
     End Sub
-    Private Sub btnOpBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOpBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpBalance.Click
 
         ' The opening balance is keyed to the first day of the From date's month. The month is not
         ' zero-padded, so March gives "-3-01".
@@ -347,8 +347,62 @@ Partial Public Class FrmStatements
             TxtOpBalance.ReadOnly = True
         End If
     End Sub
+    ''' <summary>
+    ''' Shows the opening balance saved for the From date's month (same key as btnOpBalance_Click)
+    ''' in TxtOpBalance, or 0.00 when none is saved. HasOpening tells the save to update or insert.
+    ''' </summary>
+    Private Sub LoadOpening()
+        Dim s As String = DtpFromDate.Value.Year & "-" & DtpFromDate.Value.Month & "-01"
+        HasOpening = False
+        TxtOpBalance.Text = "0.00"
+        Try
+            cn.Open()
+            Query = "SELECT `Amount` FROM `" & mdiform.ClientID & "`.`opbalance` WHERE `Date` = @Date Limit 1;"
+            Dim cmd As New MySqlCommand(Query, cn)
+            cmd.Parameters.AddWithValue("@Date", s)
+            read = cmd.ExecuteReader
+            If read.Read Then
+                HasOpening = True
+                TxtOpBalance.Text = read("Amount").ToString
+            End If
+            read.Close()
+            cn.Close()
+        Catch myerror As MySql.Data.MySqlClient.MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+    End Sub
+    ''' <summary>
+    ''' The closing of the day before the From date: the month's opening balance (TxtOpBalance,
+    ''' read by LoadOpening) plus the cash taken from the first of the month up to that day,
+    ''' counted as LoadDailySTT counts cash in hand: same-day receipts of bills not cancelled,
+    ''' receipts on older bills and other receipts, less payments. Card amounts go to the bank.
+    ''' </summary>
+    Private Function GetLastClosing() As Double
+        Dim s As String = DtpFromDate.Value.Year & "-" & DtpFromDate.Value.Month & "-01"
+        Dim range As String = " date(`Date`) >= date(@MonthStart) and date(`Date`) < date(@FromDate) "
+        GetLastClosing = Val(TxtOpBalance.Text)
+        Query = "SELECT IFNULL((SELECT sum(IFNULL((Select `Recieved` from `" & mdiform.ClientID & "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) "
+        Query += " FROM `" & mdiform.ClientID & "`.`bill` where" & range & "and `status` <>'-1'),0) "
+        Query += " + IFNULL((SELECT sum(`Recieved`) FROM `" & mdiform.ClientID & "`.`billreceipt` where" & range & "and date(`Date`) <> (Select date(`Date`) from `" & mdiform.ClientID & "`.`bill` where `billreceipt`.`billNo`= `bill`.`billNo`)),0) "
+        Query += " + IFNULL((SELECT sum(`Amount`) FROM `" & mdiform.ClientID & "`.`receipts` where" & range & "),0) "
+        Query += " - IFNULL((SELECT sum(`Amount`) FROM `" & mdiform.ClientID & "`.`payments` where" & range & "),0) as `Closing`;"
+        Try
+            cn.Open()
+            Dim cmd As New MySqlCommand(Query, cn)
+            cmd.Parameters.AddWithValue("@MonthStart", s)
+            cmd.Parameters.AddWithValue("@FromDate", Format(DtpFromDate.Value, "yyyy-MM-dd"))
+            GetLastClosing += CDbl(cmd.ExecuteScalar())
+            cn.Close()
+        Catch myerror As MySql.Data.MySqlClient.MySqlException
+            MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+    End Function
 
-    Private Sub btnCount_Click(sender As Object, e As EventArgs)
+    Private Sub btnCount_Click(sender As Object, e As EventArgs) Handles btnCount.Click
         With NoteCount
             .WindowState = FormWindowState.Normal
             .Show()
@@ -356,7 +410,7 @@ Partial Public Class FrmStatements
         End With
 
     End Sub
-    Private Sub DtpFromDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DtpFromDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DtpFromDate.ValueChanged
         ' Users whose status is not 1 see a single day and can go back at most 4 days. A date 5 or
         ' more days back is reset to today.
         If mdiform.Status <> 1 Then
@@ -377,7 +431,7 @@ Partial Public Class FrmStatements
         BtnView.PerformClick()
     End Sub
 
-    Private Sub DtpToDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DtpToDate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DtpToDate.ValueChanged
         If mdiform.Status <> 1 Then
             ' The view is not refreshed here. Restricted users get it through the From handler
             ' raised by this assignment, while users with status 1 have to press View themselves.
