@@ -635,5 +635,139 @@ Partial Public Class customer1
         updateBalance()
     End Sub
 
+    Private Function IsValidEmailFormat() As Boolean
+        Return RegularExpressions.Regex.IsMatch(Trim(CusEmail.Text), "^[A-Za-z0-9._%+-]+@[A-Za-z0-9.-]+\.[A-Za-z]{2,}$")
+    End Function
 
+    ''' <summary>
+    ''' True when a Customer row has this CID. It runs on cn1, because CusID.Text is also set while
+    ''' a reader is open on cn.
+    ''' </summary>
+    Private Function IdExist(ByVal cid As String) As Boolean
+        Dim Found As Boolean = False
+        Query = "SELECT `CID` FROM `" & mdiform.ClientID & "`.`Customer` WHERE `CID` = @CID;"
+        Try
+            cn1.Open()
+            Dim cm As New MySqlCommand(Query, cn1)
+            cm.Parameters.AddWithValue("@CID", cid)
+            Dim read1 As MySqlDataReader = cm.ExecuteReader
+            Found = read1.HasRows
+            cn1.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection",
+                            MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn1.Dispose()
+        End Try
+        Return Found
+    End Function
+
+    ''' <summary>
+    ''' Lists the customers whose name (or phone, when tb is CusMob) contains the typed text, under
+    ''' the box typed in.
+    ''' </summary>
+    Private Sub searchname(ByVal tb As TextBox)
+        KeySender = tb
+        If tb Is CusMob Then
+            Query = "SELECT `CID`, `NAME`, `Phone`, `Email`, `Location` FROM `" & mdiform.ClientID & "`.`Customer` WHERE `Phone` like @Search order by `NAME`;"
+        Else
+            Query = "SELECT `CID`, `NAME`, `Phone`, `Email`, `Location` FROM `" & mdiform.ClientID & "`.`Customer` WHERE `NAME` like @Search order by `NAME`;"
+        End If
+        Try
+            cn.Open()
+            Dim cm As New MySqlCommand(Query, cn)
+            cm.Parameters.AddWithValue("@Search", "%" & tb.Text & "%")
+            read = cm.ExecuteReader
+            DataGridView1.Rows.Clear()
+            Do While read.Read
+                DataGridView1.Rows.Add(CStr(read("CID")), Trim(read("NAME")), Trim(read("Phone")), Trim(read("Email")), Trim(read("Location")))
+            Loop
+            cn.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection",
+                            MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+        DataGridView1.Left = tb.Left
+        DataGridView1.Top = tb.Bottom
+        DataGridView1.BringToFront()
+        DataGridView1.Visible = DataGridView1.Rows.Count > 0
+    End Sub
+
+    ''' <summary>
+    ''' Reads the customer whose field equals value into the form, as BtnSave writes it, and locks
+    ''' the fields until Edit Customer.
+    ''' </summary>
+    Private Sub loadData(ByVal field As String, ByVal value As String)
+        Query = "SELECT * FROM `" & mdiform.ClientID & "`.`Customer` WHERE `" & field & "` = @Value;"
+        Try
+            cn.Open()
+            Dim cm As New MySqlCommand(Query, cn)
+            cm.Parameters.AddWithValue("@Value", value)
+            read = cm.ExecuteReader
+            If read.Read Then
+                CusTitle.Text = Trim(read("Title"))
+                CusName.Text = Trim(read("NAME"))
+                CusAge.Text = Trim(read("AGE"))
+                CusMonth.Text = Trim(read("Month"))
+                male.Checked = (Trim(read("Sex")) = "True")
+                female.Checked = Not male.Checked
+                CusMob.Text = Trim(read("Phone"))
+                txtIP.Text = Trim(read("Whatsapp"))
+                CusEmail.Text = Trim(read("Email"))
+                cusAdd.Text = Trim(read("Location"))
+                Passwd.Text = Trim(read("Password"))
+                OldUser = True
+                CusTitle.Enabled = False
+                CusAge.Enabled = False
+                CusMonth.Enabled = False
+                male.Enabled = False
+                female.Enabled = False
+                CusMob.Enabled = False
+                CusEmail.Enabled = False
+                cusAdd.Enabled = False
+            End If
+            cn.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection",
+                            MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Lists the customer's bills, newest first; a click on a row opens it in FrmBill.
+    ''' </summary>
+    Private Sub LoadHistory()
+        GrdHistory.Rows.Clear()
+        Query = "SELECT `BillNo`, `Date` FROM `" & mdiform.ClientID & "`.`Bill` WHERE `cID` = @cID order by `BillNo` desc;"
+        Try
+            cn.Open()
+            Dim cm As New MySqlCommand(Query, cn)
+            cm.Parameters.AddWithValue("@cID", CusID.Text)
+            read = cm.ExecuteReader
+            Do While read.Read
+                GrdHistory.Rows.Add(CStr(read("BillNo")), Format(read("Date"), "dd-MM-yyyy"))
+            Loop
+            cn.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection",
+                            MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+        Finally
+            cn.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets the fields that VerifyData colours back to white.
+    ''' </summary>
+    Private Sub resetcolor()
+        CusName.BackColor = Color.White
+        CusAge.BackColor = Color.White
+        CusMob.BackColor = Color.White
+        CusEmail.BackColor = Color.White
+        cusAdd.BackColor = Color.White
+    End Sub
 End Class

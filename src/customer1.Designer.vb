@@ -112,6 +112,7 @@ Partial Class customer1
     Dim NextKey As TextBox
     Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
     Dim read As MySqlDataReader
+    Dim cn1 As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
 
     Public NewSample As String
     Public CustomerID As String
