@@ -181,7 +181,7 @@ Partial Public Class tech
     Private Sub btnMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         MsgBox("Email option not Enabled")
     End Sub
-    Private Sub BtnCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCalc.Click
+    Private Sub CalculateResults() Handles BtnCalc.Click
         Dim S, HB, BUN, cr, INR, AlB, CHO, TRI, HDL, LDH, RBC, PCV, CD4, LFh, Albumin, Hgt As Decimal
         Dim diff As Double
         ' This is a single pass in row order. A derived row only sees input rows above it, and a
