@@ -327,6 +327,8 @@ Partial Public Class FrmStatements
                 i = cmd.ExecuteNonQuery()
                 ' A zero count means no row matched the date on update.
                 If i > 0 Then
+                    ' The month now has its row, so a further edit updates it.
+                    HasOpening = True
                     BtnPrint.Focus()
                     MsgBox("Opening Balance is Successfully Updated", MsgBoxStyle.Information)
                 Else
