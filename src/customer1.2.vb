@@ -279,7 +279,7 @@ Partial Public Class customer1
 
     End Sub
 
-    Private Sub GroupBox2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GroupBox2.MouseDown
+    Private Sub GroupBox2_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GroupBox2.MouseDown, Me.MouseDown, Me.MouseClick
         DataGridView1.Hide()
     End Sub
 
@@ -453,14 +453,14 @@ Partial Public Class customer1
         Me.Close()
     End Sub
 
-    Private Sub CusApp_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub CusApp_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusMob.KeyDown
         If e.KeyCode = Keys.Enter Then
             CusEmail.Focus()
         End If
 
     End Sub
 
-    Private Sub CusApp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub CusApp_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CusMob.KeyPress
         If (Char.IsDigit(e.KeyChar) = False) And (Char.IsControl(e.KeyChar) = False) Then
             e.Handled = True
         End If
@@ -542,7 +542,7 @@ Partial Public Class customer1
     Private Sub CusMonth_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusMonth.KeyUp
     End Sub
 
-    Private Sub TxtSample_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TxtSample_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles CusAge.KeyPress
         If (Char.IsDigit(e.KeyChar) = False) And (Char.IsControl(e.KeyChar) = False) Then
             e.Handled = True
         End If
@@ -769,5 +769,80 @@ Partial Public Class customer1
         CusMob.BackColor = Color.White
         CusEmail.BackColor = Color.White
         cusAdd.BackColor = Color.White
+    End Sub
+
+    Private Sub CusName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusName.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            CusAge.Focus()
+        ElseIf e.KeyCode = Keys.Down And DataGridView1.Visible Then
+            ' Down enters the search list at its first row; Enter there picks the customer.
+            DataGridView1.Focus()
+            DataGridView1.CurrentCell = DataGridView1.Rows(0).Cells(0)
+        End If
+    End Sub
+
+    Private Sub CusAge_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusAge.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            CusMonth.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The key that moved focus here from the name ends here, so the name's search list goes.
+    ''' </summary>
+    Private Sub CusAge_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusAge.KeyUp
+        DataGridView1.Visible = False
+    End Sub
+
+    Private Sub CusEmail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusEmail.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            ' The Other ID field comes next only where it is shown.
+            If txtIP.Visible Then txtIP.Focus() Else cusAdd.Focus()
+        End If
+    End Sub
+
+    Private Sub txtIP_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtIP.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            cusAdd.Focus()
+        End If
+    End Sub
+
+    Private Sub CusMob_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles CusMob.KeyUp
+        If CustomerEdit = False Then
+            If Len(CusMob.Text) > 0 Then
+                searchname(CusMob)
+            Else
+                DataGridView1.Visible = False
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A number typed after VerifyData refused the empty mobile takes its colour off.
+    ''' </summary>
+    Private Sub CusMob_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CusMob.TextChanged
+        CusMob.BackColor = Color.White
+    End Sub
+
+    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+        ' As with Enter on the list, the doctor comes next once a customer is picked.
+        cbodr.Focus()
+    End Sub
+
+    Private Sub GrpHistory_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GrpHistory.Enter
+        DataGridView1.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Dr. Booking is offered only for a customer that is saved.
+    ''' </summary>
+    Private Sub CusID_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CusID.TextChanged
+        btnBooking.Visible = IdExist(CusID.Text)
+    End Sub
+
+    Private Sub btnBooking_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBooking.Click
+        frmDrBooking.Show()
+        frmDrBooking.BringToFront()
+        frmDrBooking.CusID.Text = CusID.Text
     End Sub
 End Class

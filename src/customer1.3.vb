@@ -345,4 +345,59 @@ Partial Public Class customer1
         updateBalance()
     End Sub
 
+    Private Sub txtAdv_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtAdv.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            txtCard.Focus()
+        ElseIf e.KeyCode = Keys.Up Then
+            TxtDiscount.Focus()
+        End If
+    End Sub
+
+    Private Sub txtCard_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles txtCard.KeyDown
+        If e.KeyCode = Keys.Enter Then
+            btnSaveBill.Focus()
+        ElseIf e.KeyCode = Keys.Up Then
+            txtAdv.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Cash and card take digits and one decimal point.
+    ''' </summary>
+    Private Sub txtAdv_KeyPress(sender As System.Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtAdv.KeyPress, txtCard.KeyPress
+        Dim tb As TextBox = sender
+        If e.KeyChar = "." And (Not tb.Text.Contains(".") Or tb.SelectedText.Contains(".")) Then Exit Sub
+        If Not Char.IsDigit(e.KeyChar) And Not Char.IsControl(e.KeyChar) Then
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' An empty box becomes 0.00, so the totals always read a number.
+    ''' </summary>
+    Private Sub txtAdv_Leave(sender As Object, e As System.EventArgs) Handles txtAdv.Leave, txtCard.Leave
+        Dim tb As TextBox = sender
+        tb.Text = FormatNumber(Val(tb.Text.Replace(",", "")), 2)
+    End Sub
+
+    Private Sub txtAdv_MouseClick(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles txtAdv.MouseClick, txtCard.MouseClick
+        CType(sender, TextBox).SelectAll()
+    End Sub
+
+    Private Sub txtAdv_TextChanged(sender As System.Object, e As System.EventArgs) Handles txtAdv.TextChanged, txtCard.TextChanged
+        ' While the box is empty or holds only a point the balance waits for Leave to write 0.00.
+        If IsNumeric(CType(sender, TextBox).Text) Then updateBalance()
+    End Sub
+
+    Private Sub DgwTests_LostFocus(sender As Object, e As System.EventArgs) Handles DgwTests.LostFocus
+        DgwTests.Visible = False
+    End Sub
+
+    Private Sub DgwTests_KeyUp(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles DgwTests.KeyUp
+        ' Escape may not reach KeyDown when the grid treats it as a dialog key.
+        If e.KeyCode = Keys.Escape Then
+            DgwTests.Visible = False
+            TxtTests.Focus()
+        End If
+    End Sub
 End Class

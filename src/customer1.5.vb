@@ -209,4 +209,191 @@ Partial Public Class customer1
     Private Sub btnSaveCus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveCus.Click
         BtnSave.PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' Saves the customer when new, then the bill under the number shown, its tests (groups
+    ''' expanded) and the day's receipt; prints as the options ask, refreshes the day list and
+    ''' clears the form for the next patient.
+    ''' </summary>
+    Private Sub btnSaveBill_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveBill.Click
+        If DGW1.Rows.Count = 0 Then
+            MsgBox("Please add the tests")
+            TxtTests.Focus()
+            Exit Sub
+        End If
+        If Not IdExist(CusID.Text) Then BtnSave_Click(BtnSave, e)
+        If Not IdExist(CusID.Text) Then Exit Sub
+
+        ActBillNumber = lblBillNo.Text
+        IsFemail = female.Checked
+        IsChild = Val(CusAge.Text) <= 10
+        ' Only the exact text "0.00" counts as paid, as FrmBill reads the balance.
+        Dim Status As String = "0"
+        If TxtBalance.Text = "0.00" Then Status = "1"
+
+        Dim Saved As Boolean = False
+        Query = "INSERT INTO  `" & mdiform.ClientID & "`.`Bill`(`BillNo`,`Date`,`cID`,`Doctor`,`Amount`,`Discount`,`Status`)VALUES(@BillNo,@Date,@cID,@Doctor,@Amount,@Discount,@Status)"
+        Try
+            cn.Open()
+            Dim command As MySqlCommand = New MySqlCommand(Query, cn)
+            command.Parameters.AddWithValue("@BillNo", ActBillNumber)
+            command.Parameters.AddWithValue("@Date", Format(Now, "yyyy/MM/dd HH:mm:ss"))
+            command.Parameters.AddWithValue("@cID", CusID.Text)
+            command.Parameters.AddWithValue("@Doctor", cbodr.Text)
+            command.Parameters.AddWithValue("@Amount", Str(Convert.ToDecimal(TxtTotal.Text)))
+            command.Parameters.AddWithValue("@Discount", Str(Convert.ToDecimal(TxtDiscount.Text)))
+            command.Parameters.AddWithValue("@Status", Status)
+            Saved = command.ExecuteNonQuery() > 0
+
+            Query = "INSERT INTO  `" & mdiform.ClientID & "`.`BillReceipt`(`Date`,`Tech`,`cID`,`Amount`,`Discount`,`Balance`,`Card`,`Recieved`,`BillNo`)VALUES(@Date,@Tech,@cID,@Amount,@Discount,@Balance,@Card,@Recieved,@BillNo)"
+            command = New MySqlCommand(Query, cn)
+            command.Parameters.AddWithValue("@Date", Format(Now, "yyyy-MM-dd"))
+            command.Parameters.AddWithValue("@Tech", mdiform.TechID)
+            command.Parameters.AddWithValue("@cID", CusID.Text)
+            command.Parameters.AddWithValue("@Amount", Str(Convert.ToDecimal(TxtTotal.Text)))
+            command.Parameters.AddWithValue("@Discount", Str(Convert.ToDecimal(TxtDiscount.Text)))
+            command.Parameters.AddWithValue("@Balance", Str(Convert.ToDecimal(TxtBalance.Text)))
+            command.Parameters.AddWithValue("@Card", Str(Convert.ToDecimal(txtCard.Text)))
+            command.Parameters.AddWithValue("@Recieved", Str(Convert.ToDecimal(txtAdv.Text)))
+            command.Parameters.AddWithValue("@BillNo", ActBillNumber)
+            command.ExecuteNonQuery()
+            cn.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
+        Finally
+            cn.Dispose()
+        End Try
+        If Not Saved Then Exit Sub
+
+        ' The tests as the test request form lists them: "name^G" for a group, "name^T" for a test.
+        TestsToRequest = ""
+        For Each r As DataGridViewRow In DGW1.Rows
+            If Mid(r.Cells(0).Value, 1, 1) = "G" Then
+                TestsToRequest = TestsToRequest & "|" & SaveBillTest(r.Cells(0).Value, r.Cells(3).Value) & "^G"
+                SaveGroupTests(Mid(r.Cells(0).Value, 2), 1)
+            Else
+                TestsToRequest = TestsToRequest & "|" & SaveBillTest(r.Cells(0).Value, r.Cells(3).Value) & "^T"
+            End If
+        Next
+        TestsToRequest = Mid(TestsToRequest, 2)
+
+        If ChkPrint.Checked Then
+            ' "Single Print" unchecked (DuplicateBill) prints the bill twice.
+            For copy As Integer = 1 To If(chkBill.Checked, 1, 2)
+                If PrnLaser.Checked Then
+                    StartTest = 0
+                    PrintDocument1.PrinterSettings.PrinterName = mdiform.BillPrinter
+                    For i = 0 To PrintDocument1.PrinterSettings.PaperSizes.Count - 1
+                        If PrintDocument1.PrinterSettings.PaperSizes(i).PaperName = "A5" Then
+                            PrintDocument1.DefaultPageSettings.PaperSize = PrintDocument1.PrinterSettings.PaperSizes(i)
+                            Exit For
+                        End If
+                    Next
+                    PrintDocument1.DefaultPageSettings.Landscape = False
+                    PrintDocument1.Print()
+                Else
+                    PrintSmall()
+                End If
+            Next
+        End If
+        If chkTestRequest.Checked Then
+            PrintDocument3.PrinterSettings.PrinterName = mdiform.BillPrinter
+            For i = 0 To PrintDocument3.PrinterSettings.PaperSizes.Count - 1
+                If PrintDocument3.PrinterSettings.PaperSizes(i).PaperName = "A5" Then
+                    PrintDocument3.DefaultPageSettings.PaperSize = PrintDocument3.PrinterSettings.PaperSizes(i)
+                    Exit For
+                End If
+            Next
+            PrintDocument3.DefaultPageSettings.Landscape = False
+            PrintDocument3.Print()
+        End If
+
+        mdiform.PopulateTree()
+
+        clear()
+        DGW1.Rows.Clear()
+        TxtTests.Left = 72
+        TxtTests.Top = 245
+        TxtTotal.Text = "0.00"
+        TxtDiscount.Text = "0.00"
+        txtAdv.Text = "0.00"
+        txtCard.Text = "0.00"
+        GTotal.Text = "0.00"
+        TxtBalance.Text = "0.00"
+        LoadNextCIDNumber()
+    End Sub
+
+    ''' <summary>
+    ''' Writes one Tests row of bill ActBillNumber and returns its name: ID "G" and a number is a
+    ''' group heading, any other ID a test from TestDetails with the range for the patient (child,
+    ''' female, else the normal range).
+    ''' </summary>
+    Private Function SaveBillTest(ByVal ID As String, ByVal Rate As String) As String
+        Dim TestName As String = ""
+        Dim Section As String = ""
+        Dim Unit As String = ""
+        Dim Range As String = ""
+        Dim Method As String = ""
+        If Mid(ID, 1, 1) = "G" Then
+            Query = "SELECT `GroupName` as `Name`, `Section` FROM `" & mdiform.ClientID & "`.`testgroup` WHERE `ID` = @ID;"
+        Else
+            Query = "SELECT * FROM `" & mdiform.ClientID & "`.`TestDetails` WHERE `TestID` = @ID;"
+        End If
+        Try
+            cn.Open()
+            Dim command As MySqlCommand = New MySqlCommand(Query, cn)
+            command.Parameters.AddWithValue("@ID", If(Mid(ID, 1, 1) = "G", Mid(ID, 2), ID))
+            read = command.ExecuteReader
+            If read.Read Then
+                TestName = Trim(read("Name"))
+                Section = Trim(read("Section"))
+                If Mid(ID, 1, 1) <> "G" Then
+                    Unit = Trim(read("Units"))
+                    Method = Trim(read("Methord"))
+                    Range = Trim(read("NormalRanges"))
+                    If IsChild And Trim(read("NormalC")) <> "" Then
+                        Range = Trim(read("NormalC"))
+                    ElseIf IsFemail And Trim(read("NormalF")) <> "" Then
+                        Range = Trim(read("NormalF"))
+                    End If
+                End If
+            End If
+            read.Close()
+            If TestName <> "" Then
+                Query = "INSERT INTO  `" & mdiform.ClientID & "`.`Tests`(`BillNo`,`TestID`,`TestName`,`Rate`,`Section`,`Unit`,`Range`,`Method`)VALUES(@BillNo,@TestID,@TestName,@Rate,@Section,@Unit,@Range,@Method)"
+                command = New MySqlCommand(Query, cn)
+                command.Parameters.AddWithValue("@BillNo", ActBillNumber)
+                command.Parameters.AddWithValue("@TestID", ID)
+                command.Parameters.AddWithValue("@TestName", TestName)
+                command.Parameters.AddWithValue("@Rate", Str(Convert.ToDecimal(Rate)))
+                command.Parameters.AddWithValue("@Section", Section)
+                command.Parameters.AddWithValue("@Unit", Unit)
+                command.Parameters.AddWithValue("@Range", Range)
+                command.Parameters.AddWithValue("@Method", Method)
+                command.ExecuteNonQuery()
+            End If
+            cn.Close()
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
+        Finally
+            cn.Dispose()
+        End Try
+        Return TestName
+    End Function
+
+    ''' <summary>
+    ''' Writes the members of a group after its heading, at rate 0.00 since the group carries the
+    ''' rate, and adds them to TestsToRequest. As FrmBill's test request does, groups are opened
+    ''' down to the third level and a group found there is listed but not opened.
+    ''' </summary>
+    Private Sub SaveGroupTests(ByVal GroupID As String, ByVal Level As Integer)
+        For Each Item As String In TestGroup.GetTestsFromGroup(GroupID).Split(",")
+            If Mid(Item, 1, 1) = "G" Then
+                TestsToRequest = TestsToRequest & "|" & SaveBillTest(Item, "0.00") & "^G"
+                If Level < 3 Then SaveGroupTests(Mid(Item, 2), Level + 1)
+            ElseIf Item <> "" Then
+                TestsToRequest = TestsToRequest & "|" & SaveBillTest(Mid(Item, 2), "0.00") & "^T"
+            End If
+        Next
+    End Sub
 End Class
