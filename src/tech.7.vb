@@ -170,7 +170,7 @@ Partial Public Class tech
             SMSStatus.Show()
         End If
     End Sub
-    Private Sub chkPrinter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPrinter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPrinter.CheckedChanged
         mdiform.AskForPrinter = chkPrinter.Checked
     End Sub
     ''' <summary>
@@ -189,7 +189,7 @@ Partial Public Class tech
             SendKeys.Send("{enter}")
         End If
     End Sub
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' The button caption records the state: ">" means column 2 is narrow (150) and "<" means
         ' it is wide (700).
         If Button8.Text = ">" Then
@@ -200,7 +200,7 @@ Partial Public Class tech
             DGW1.Columns(2).Width = 150
         End If
     End Sub
-    Private Sub PrnEnvelop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PrnEnvelop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrnEnvelop.Click
         ' Takes the first DL envelope size the printer reports. If there is none, the printer's
         ' default paper is kept.
         For i As Integer = 0 To PrintDocument2.PrinterSettings.PaperSizes.Count - 1
@@ -216,7 +216,7 @@ Partial Public Class tech
     ''' Customer fields are reloaded for the current sample ID before drawing, so the envelope never
     ''' shows a previous patient.
     ''' </summary>
-    Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
         SetCustomerDetails(TxtSid.Text)
         ' Coordinates are in hundredths of an inch, so text starts 5.5 in from the left. Lines are
         ' 0.2 in apart.
@@ -231,6 +231,7 @@ Partial Public Class tech
     Public Sub New()
         InitializeComponent()
     End Sub
-    Private Sub ShowHeader_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowHeader_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHeader.CheckedChanged
+        ShowHead = ShowHeader.Checked
     End Sub
 End Class
