@@ -119,7 +119,7 @@ Partial Public Class FrmBill
     End Sub
 
 
-    Private Sub BtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnReport.Click
         If Len(TxtBill.Text) > 5 Then
             tech.Show()
             tech.BringToFront()

@@ -146,7 +146,7 @@ Partial Public Class FrmBill
 
     End Sub
 
-    Private Sub PrintDocument3_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument3_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument3.PrintPage
         Dim x As Single
         x = CSng(300 - (e.Graphics.MeasureString("TEST REQUEST FORM", NFont).Width / 2))
         e.Graphics.DrawString("TEST REQUEST FORM", NFont, Brushes.Black, x, tMargin)

@@ -4,7 +4,7 @@ Partial Public Class FrmBill
 
 #Region " Not Used "
 
-    Private Sub btnTR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTR.Click
         Dim r
         Dim actTest As String
         Dim Details() As String
@@ -93,7 +93,7 @@ Partial Public Class FrmBill
         End If
     End Sub
 #End Region
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' SMSType and SMSBillNo are both assigned before SMSStatus is shown.
         mdiform.SMSType = "THANKS"
         SMSStatus.SMSBillNo = TxtBill.Text
@@ -108,8 +108,8 @@ Partial Public Class FrmBill
 
     End Sub
 
-    Private Sub cbodr_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-
+    Private Sub cbodr_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbodr.GotFocus
+        cbodr.SelectAll()
     End Sub
 
     Private Sub cbodr_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -124,7 +124,7 @@ Partial Public Class FrmBill
     ''' Draws the receipt as one page. HasMorePages is never set, so rows that run past the paper
     ''' edge are not carried to a second page.
     ''' </summary>
-    Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
         Dim MyString As SizeF
         Dim X As Single
         Dim Labdetails() As String
@@ -283,7 +283,7 @@ Partial Public Class FrmBill
     ''' A payment row counts only when column 0 is filled and columns 1 and 2 are both numeric. A
     ''' cell with no value compares equal to "", so such a row goes to the reset branch.
     ''' </summary>
-    Private Sub DgPAY_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DgPAY_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgPAY.CellEndEdit
         If DgPAY.CurrentRow.Cells(0).Value <> "" And IsNumeric(DgPAY.CurrentRow.Cells(1).Value) And IsNumeric(DgPAY.CurrentRow.Cells(2).Value) Then
             ' FormatNumber uses the current culture's grouping. For example, 1234.5 becomes
             ' "1,234.50".

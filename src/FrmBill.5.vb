@@ -7,7 +7,7 @@ Partial Public Class FrmBill
     ''' Fills an empty current row with today's date and zero amounts, but only if no row already
     ''' carries today's date, so each day gets at most one row.
     ''' </summary>
-    Private Sub DgPAY_CellEnter(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub DgPAY_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles DgPAY.CellEnter
         Dim dtmFlag As Boolean = False
 
         ' A new row's cell holds Nothing, which VB compares equal to an empty string, so fresh
@@ -28,7 +28,7 @@ Partial Public Class FrmBill
         End If
     End Sub
 
-    Private Sub DgPAY_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub DgPAY_KeyDown(sender As Object, e As KeyEventArgs) Handles DgPAY.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter moves to Save only from the last row; on other rows the grid handles it as
             ' usual.
@@ -37,7 +37,7 @@ Partial Public Class FrmBill
             End If
         End If
     End Sub
-    Private Sub DgPAY_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub DgPAY_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DgPAY.EditingControlShowing
         Dim tb As TextBox = TryCast(e.Control, TextBox)
         If tb IsNot Nothing Then
             ' The grid reuses its editing TextBox, so removing the handler first keeps it from
