@@ -161,13 +161,13 @@ Public Class FrmCBC
         PLT.Series("WBC").Points.Clear()
         RBC.Series("WBC").Points.Clear()
 
-        ' The sample is looked up by lblID.Text, which must equal both SID and SEQ. Its PID then
-        ' replaces lblID.Text and keys the tests query below.
-        Query = "SELECT `SEQ` ,`SID`, `PID` FROM `mispa`.`Sample`  where `SID` = @ID and `SEQ` = @ID;"
+        ' The sample is the analyser order picked (its ID) or the one saved into the bill (its SID).
+        ' Its ID then replaces lblID.Text and keys the tests query below.
+        Query = "SELECT `ID` FROM `sysmex`.`sample`  where `ID` = @ID or `SID` = @ID;"
         Try
             cn.Open()
             Dim cmd As New MySqlCommand(Query, cn)
-            cmd.Parameters.AddWithValue("@ID", lblID.Text)
+            cmd.Parameters.AddWithValue("@ID", OrderID)
             read = cmd.ExecuteReader
 
             DGW1.Rows.Clear()
@@ -175,7 +175,7 @@ Public Class FrmCBC
             If read.HasRows Then
                 DGW1.Rows.Clear()
                 While read.Read
-                    lblID.Text = Trim(read("PID"))
+                    lblID.Text = Trim(read("ID"))
                 End While
             End If
 
@@ -187,9 +187,8 @@ Public Class FrmCBC
             cn.Dispose()
         End Try
 
-        ' The schema comes from mdiform.ClientID and is concatenated because MySQL parameters can
-        ' only stand for values, not identifiers.
-        Query = "SELECT `SEQ`,`Value`,`Unit`,`Range` , `Flag`,`TestName`, `ID`,`TestCode`,`Order`  FROM " & mdiform.ClientID & ".tests  where `SEQ` = @SEQ order by `Order` asc;"
+        ' The analyser's values for that sample, in the grid's columns: name, result, ID, code.
+        Query = "SELECT `TestName`,`Value`,`ID`,`TestCode` FROM `sysmex`.`tests`  where `SID` = @SEQ order by `ID` asc;"
         Try
             cn.Open()
             Dim cmd As New MySqlCommand(Query, cn)
@@ -246,7 +245,7 @@ Public Class FrmCBC
                     ElseIf read("TestCode").contains("ALARMS") Then
                         'do nothing
                     Else
-                        DGW1.Rows.Add(Trim(read("TestName")), Trim(read("Flag")), Trim(read("Value")), Trim(read("Unit")), read("Range"), read("ID"), read("Order"))
+                        DGW1.Rows.Add(Trim(read("TestName")), Trim(read("Value")), read("ID"), Trim(read("TestCode")))
                     End If
 
                 End While
@@ -415,7 +414,7 @@ Public Class FrmCBC
         cboOrder.Text = ""
         ' The date is compared as a yyyy-MM-dd string, the same format SDatePicker_ValueChanged
         ' passes in.
-        Query = "SELECT Id  FROM `Mispa`.`Sample` where DATE_FORMAT(`Date`, '%Y-%m-%d')=@ODate;"
+        Query = "SELECT Id  FROM `Sysmex`.`Sample` where DATE_FORMAT(`Date`, '%Y-%m-%d')=@ODate;"
 
         Try
             cn.Open()
