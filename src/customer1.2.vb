@@ -171,6 +171,8 @@ Partial Public Class customer1
             End If
 
             mdiform.PopulateTree()
+            ' A saved customer may keep the number shown, so CusID_TextChanged does not see it.
+            btnBooking.Visible = IdExist(CusID.Text)
         End If
 
 
