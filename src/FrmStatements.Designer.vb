@@ -61,7 +61,7 @@ Partial Class FrmStatements
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(984, 76)
+        Me.Panel1.Size = New System.Drawing.Size(840, 76)
         Me.Panel1.TabIndex = 0
         '
         'cboType
@@ -70,56 +70,56 @@ Partial Class FrmStatements
         Me.cboType.Items.AddRange(New Object() {"DAILY STATEMENT", "CANCELLED BILLS", "PENDING", "AGENT WISE", "PAYMENTS", "RECEIPTS", "TESTS BILLED", "TESTS PROCESSED"})
         Me.cboType.Location = New System.Drawing.Point(10, 10)
         Me.cboType.Name = "cboType"
-        Me.cboType.Size = New System.Drawing.Size(170, 21)
+        Me.cboType.Size = New System.Drawing.Size(160, 21)
         Me.cboType.TabIndex = 0
         '
         'DtpFromDate
         '
         Me.DtpFromDate.CustomFormat = "dd-MMM-yyyy"
         Me.DtpFromDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DtpFromDate.Location = New System.Drawing.Point(190, 10)
+        Me.DtpFromDate.Location = New System.Drawing.Point(180, 10)
         Me.DtpFromDate.Name = "DtpFromDate"
-        Me.DtpFromDate.Size = New System.Drawing.Size(120, 20)
+        Me.DtpFromDate.Size = New System.Drawing.Size(110, 20)
         Me.DtpFromDate.TabIndex = 1
         '
         'DtpToDate
         '
         Me.DtpToDate.CustomFormat = "dd-MMM-yyyy"
         Me.DtpToDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
-        Me.DtpToDate.Location = New System.Drawing.Point(320, 10)
+        Me.DtpToDate.Location = New System.Drawing.Point(300, 10)
         Me.DtpToDate.Name = "DtpToDate"
-        Me.DtpToDate.Size = New System.Drawing.Size(120, 20)
+        Me.DtpToDate.Size = New System.Drawing.Size(110, 20)
         Me.DtpToDate.TabIndex = 2
         '
         'cboParty
         '
-        Me.cboParty.Location = New System.Drawing.Point(450, 10)
+        Me.cboParty.Location = New System.Drawing.Point(420, 10)
         Me.cboParty.Name = "cboParty"
-        Me.cboParty.Size = New System.Drawing.Size(220, 21)
+        Me.cboParty.Size = New System.Drawing.Size(200, 21)
         Me.cboParty.TabIndex = 3
         '
         'chkDetailed
         '
-        Me.chkDetailed.Location = New System.Drawing.Point(680, 10)
+        Me.chkDetailed.Location = New System.Drawing.Point(215, 43)
         Me.chkDetailed.Name = "chkDetailed"
-        Me.chkDetailed.Size = New System.Drawing.Size(80, 22)
-        Me.chkDetailed.TabIndex = 4
+        Me.chkDetailed.Size = New System.Drawing.Size(75, 22)
+        Me.chkDetailed.TabIndex = 7
         Me.chkDetailed.Text = "Detailed"
         '
         'chkPending
         '
-        Me.chkPending.Location = New System.Drawing.Point(765, 10)
+        Me.chkPending.Location = New System.Drawing.Point(295, 43)
         Me.chkPending.Name = "chkPending"
-        Me.chkPending.Size = New System.Drawing.Size(110, 22)
-        Me.chkPending.TabIndex = 5
+        Me.chkPending.Size = New System.Drawing.Size(100, 22)
+        Me.chkPending.TabIndex = 8
         Me.chkPending.Text = "Pending only"
         '
         'BtnView
         '
-        Me.BtnView.Location = New System.Drawing.Point(880, 8)
+        Me.BtnView.Location = New System.Drawing.Point(630, 8)
         Me.BtnView.Name = "BtnView"
         Me.BtnView.Size = New System.Drawing.Size(90, 26)
-        Me.BtnView.TabIndex = 6
+        Me.BtnView.TabIndex = 4
         Me.BtnView.Text = "&View"
         '
         'TxtOpBalance
@@ -127,47 +127,47 @@ Partial Class FrmStatements
         Me.TxtOpBalance.Location = New System.Drawing.Point(10, 44)
         Me.TxtOpBalance.Name = "TxtOpBalance"
         Me.TxtOpBalance.ReadOnly = True
-        Me.TxtOpBalance.Size = New System.Drawing.Size(100, 20)
-        Me.TxtOpBalance.TabIndex = 7
+        Me.TxtOpBalance.Size = New System.Drawing.Size(90, 20)
+        Me.TxtOpBalance.TabIndex = 5
         Me.TxtOpBalance.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'btnOpBalance
         '
-        Me.btnOpBalance.Location = New System.Drawing.Point(115, 41)
+        Me.btnOpBalance.Location = New System.Drawing.Point(105, 41)
         Me.btnOpBalance.Name = "btnOpBalance"
-        Me.btnOpBalance.Size = New System.Drawing.Size(110, 26)
-        Me.btnOpBalance.TabIndex = 8
+        Me.btnOpBalance.Size = New System.Drawing.Size(100, 26)
+        Me.btnOpBalance.TabIndex = 6
         Me.btnOpBalance.Text = "EDIT Opening"
         '
         'btnCount
         '
-        Me.btnCount.Location = New System.Drawing.Point(240, 41)
+        Me.btnCount.Location = New System.Drawing.Point(400, 41)
         Me.btnCount.Name = "btnCount"
-        Me.btnCount.Size = New System.Drawing.Size(100, 26)
+        Me.btnCount.Size = New System.Drawing.Size(90, 26)
         Me.btnCount.TabIndex = 9
         Me.btnCount.Text = "Note &Count"
         '
         'BtnExport
         '
-        Me.BtnExport.Location = New System.Drawing.Point(680, 41)
+        Me.BtnExport.Location = New System.Drawing.Point(500, 41)
         Me.BtnExport.Name = "BtnExport"
-        Me.BtnExport.Size = New System.Drawing.Size(90, 26)
+        Me.BtnExport.Size = New System.Drawing.Size(75, 26)
         Me.BtnExport.TabIndex = 10
         Me.BtnExport.Text = "P&DF"
         '
         'btnXL
         '
-        Me.btnXL.Location = New System.Drawing.Point(780, 41)
+        Me.btnXL.Location = New System.Drawing.Point(580, 41)
         Me.btnXL.Name = "btnXL"
-        Me.btnXL.Size = New System.Drawing.Size(90, 26)
+        Me.btnXL.Size = New System.Drawing.Size(75, 26)
         Me.btnXL.TabIndex = 11
         Me.btnXL.Text = "&Excel"
         '
         'BtnPrint
         '
-        Me.BtnPrint.Location = New System.Drawing.Point(880, 41)
+        Me.BtnPrint.Location = New System.Drawing.Point(660, 41)
         Me.BtnPrint.Name = "BtnPrint"
-        Me.BtnPrint.Size = New System.Drawing.Size(90, 26)
+        Me.BtnPrint.Size = New System.Drawing.Size(75, 26)
         Me.BtnPrint.TabIndex = 12
         Me.BtnPrint.Text = "&Print"
         '
@@ -191,7 +191,7 @@ Partial Class FrmStatements
         Me.DataGridView1.Name = "DataGridView1"
         Me.DataGridView1.ReadOnly = True
         Me.DataGridView1.RowHeadersVisible = False
-        Me.DataGridView1.Size = New System.Drawing.Size(984, 535)
+        Me.DataGridView1.Size = New System.Drawing.Size(840, 484)
         Me.DataGridView1.TabIndex = 1
         '
         'PrintDocument1
@@ -202,7 +202,7 @@ Partial Class FrmStatements
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(984, 611)
+        Me.ClientSize = New System.Drawing.Size(840, 560)
         Me.Controls.Add(Me.DataGridView1)
         Me.Controls.Add(Me.Panel1)
         Me.Name = "FrmStatements"
