@@ -11,6 +11,7 @@ Partial Public Class tech
 
     Private Sub PdfReport(ByVal SaveOnly As Boolean)
 
+        PdfFonts.Use()
         Dim doc As PdfDocument = New PdfDocument()
         doc.Info.Title = "Created with EasyLab"
         Dim rptFontname As String = mdiform.rptFontname
@@ -76,11 +77,11 @@ Partial Public Class tech
                 gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                 gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                 gfx.DrawString(":  " + CustomerId, PdfFont7b, Brushes.Black, 95, TMargin + 45)
-                ' Image.FromFile throws if SampleID.jpg is missing from UserAppDataPath, and
-                ' nothing here catches it, so no PDF is saved. The image is disposed right after
-                ' drawing because FromFile keeps the file open until then. Every page header reads
+                ' ReadAllBytes throws if SampleID.jpg is missing from UserAppDataPath, and
+                ' nothing here catches it, so no PDF is saved. The file is read through a stream
+                ' because the image library does not map the backslash path. Every page header reads
                 ' the file again.
-                Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                 gfx.DrawImage(sampleImage, 420, TMargin + 20, 140, 40)
                 sampleImage.Dispose()
                 File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")
@@ -104,7 +105,7 @@ Partial Public Class tech
                 gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                 gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                 gfx.DrawString(":  " + CustomerId, PdfFont7b, Brushes.Black, 420, TMargin + 30)
-                Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                 gfx.DrawImage(sampleImage, 25, TMargin - 12, 25, 65)
                 sampleImage.Dispose()
                 File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")
@@ -378,7 +379,7 @@ Partial Public Class tech
                             gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                             gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                             gfx.DrawString(":  " + TxtSid.Text, PdfFont7b, Brushes.Black, 95, TMargin + 45)
-                            Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                            Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                             gfx.DrawImage(sampleImage, 420, TMargin + 20, 140, 40)
                             sampleImage.Dispose()
                             File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")
@@ -400,7 +401,7 @@ Partial Public Class tech
                             gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                             gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                             gfx.DrawString(":  " + CustomerId, PdfFont7b, Brushes.Black, 420, TMargin + 30)
-                            Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                            Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                             gfx.DrawImage(sampleImage, 25, TMargin - 12, 25, 65)
                             sampleImage.Dispose()
                             File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")
@@ -618,7 +619,7 @@ Partial Public Class tech
                         gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                         gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                         gfx.DrawString(":  " + TxtSid.Text, PdfFont7b, Brushes.Black, 95, TMargin + 45)
-                        Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                        Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                         gfx.DrawImage(sampleImage, 420, TMargin + 20, 140, 40)
                         sampleImage.Dispose()
                         File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")
@@ -640,7 +641,7 @@ Partial Public Class tech
                         gfx.DrawString(":  " + RegDate, PdfFont9, Brushes.Black, 420, TMargin)
                         gfx.DrawString(":  " + ReportDate, PdfFont9, Brushes.Black, 420, TMargin + 15)
                         gfx.DrawString(":  " + CustomerId, PdfFont7b, Brushes.Black, 420, TMargin + 30)
-                        Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromFile(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")
+                        Dim sampleImage As System.Drawing.Image = System.Drawing.Image.FromStream(New MemoryStream(File.ReadAllBytes(System.Windows.Forms.Application.UserAppDataPath + "\SampleID.jpg")))
                         gfx.DrawImage(sampleImage, 25, TMargin - 12, 25, 65)
                         sampleImage.Dispose()
                         File.Delete(System.Windows.Forms.Application.StartupPath + "\SampleID.jpg")

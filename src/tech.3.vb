@@ -320,7 +320,7 @@ Partial Public Class tech
     ''' <summary>
     ''' Enables buttons according to the bill's status. Every button except btnPrint is reset first.
     ''' As a result, btnPrint keeps its previous state for statuses other than 3, 6, 6a and 7, and
-    ''' for status 3 when PrintLock is neither "yes" nor "no".
+    ''' for status 3 when PrintLock is neither "yes" nor "no". Print and Print This Page follow it.
     ''' </summary>
     Public Sub LoadStatus()
         Button7.Enabled = True
@@ -390,7 +390,9 @@ Partial Public Class tech
         Finally
             cn.Dispose()
         End Try
-
+        ' The preview's two print buttons follow the view button.
+        Button3.Enabled = btnPrint.Enabled
+        Button2.Enabled = btnPrint.Enabled
 
     End Sub
 

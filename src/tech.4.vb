@@ -122,8 +122,8 @@ Partial Public Class tech
 
             Me.Panel1.Width = Me.Width - 8
             Me.Panel1.Height = Me.Height - 20
-            ' Uses the first paper size the printer reports.
-            PrintDocument1.DefaultPageSettings.PaperSize = PrintDocument1.PrinterSettings.PaperSizes(0)
+            ' Uses the first paper size the printer reports, passing over a custom size of no extent.
+            PrintDocument1.DefaultPageSettings.PaperSize = PrintDocument1.PrinterSettings.PaperSizes.Cast(Of System.Drawing.Printing.PaperSize).First(Function(p) p.Width > 0)
             LoadStatus()
             Panel1.Visible = True
         End If

@@ -107,10 +107,10 @@ Partial Public Class tech
     End Sub
 
     ''' <summary>
-    ''' The day list shows the statuses this screen has changed.
+    ''' When the user closes the screen, the day list shows the statuses it has changed.
     ''' </summary>
     Private Sub tech_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        mdiform.PopulateTree()
+        If e.CloseReason = CloseReason.UserClosing Then mdiform.PopulateTree()
     End Sub
 
     ''' <summary>
@@ -162,7 +162,7 @@ Partial Public Class tech
         T(":  " & RegDate, pFont, 420, TMargin)
         T(":  " & ReportDate, pFont, 420, TMargin + 15)
         If File.Exists(Application.UserAppDataPath & "\SampleID.jpg") Then
-            Dim sampleImage As Image = Image.FromFile(Application.UserAppDataPath & "\SampleID.jpg")
+            Dim sampleImage As Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(Application.UserAppDataPath & "\SampleID.jpg")))
             g.DrawImage(sampleImage, 420, TMargin + 20, 140, 40)
             sampleImage.Dispose()
         End If

@@ -51,7 +51,10 @@ Namespace Spire.Barcode.Forms
                 End Select
                 Dim ext As String = IO.Path.GetExtension(fileName).ToLowerInvariant()
                 Dim fmt As Imaging.ImageFormat = If(ext = ".png", Imaging.ImageFormat.Png, If(ext = ".bmp", Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Jpeg))
-                bmp.Save(fileName, fmt)
+                ' Through a file stream, so that the path is mapped as the program's other file access is.
+                Using file As IO.FileStream = IO.File.Create(fileName)
+                    bmp.Save(file, fmt)
+                End Using
             End Using
         End Sub
     End Class
