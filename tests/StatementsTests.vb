@@ -209,6 +209,7 @@ Public Class StatementsTests
         Assert.Equal("You cannot See Data Older Than 5 Days", LastMessage())
         Assert.Equal({Now.Date, Now.Date}, dates)
         Close(f)
+        Run(Sub() Main(1))
     End Sub
 
     <Fact>
