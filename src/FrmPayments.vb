@@ -415,7 +415,7 @@ Public Class FrmPayments
         PDFStatment()
     End Sub
     Private Sub PDFStatment()
-        PdfFontResolver.Use()
+        PdfFonts.Use()
         ' Rows are 15 points apart. The title is at 50 and the column heads at 65, so data row r
         ' sits at 65 + 15r. Rows 1 to 50 fit on the first page, and row 51 reaches 830 and starts
         ' a new page at 40. This is within the A4 height of 842 points.

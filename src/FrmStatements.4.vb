@@ -16,7 +16,7 @@ Partial Public Class FrmStatements
     '##########################################
     'Export Daily Statement To PDF
     Private Sub PDFStatment()
-        PdfFontResolver.Use()
+        PdfFonts.Use()
 
         ' Each row first moves yPos down by 15, so the first row's text baseline is at 35 and its
         ' box spans 25 to 40.
