@@ -72,6 +72,13 @@ Public Module Harness
     End Sub
 
     Private Sub UiLoop()
+        ' An exception in an event handler is recorded as a message and the loop goes on.
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.CatchException)
+        AddHandler Application.ThreadException, Sub(s, e)
+                                                     SyncLock Messages
+                                                         Messages.Add("error: " & e.Exception.Message)
+                                                     End SyncLock
+                                                 End Sub
         host = New Control()
         host.CreateControl()
         Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
