@@ -101,13 +101,13 @@ Partial Public Class FrmBill
     End Sub
 
     ''' <summary>
-    ''' Adds a bill row's code and rate to List and, for a group, its members with rate 0, three
-    ''' levels deep as btnTR_Click lists them. Codes are as Tests.TestID holds them: "G" and the
+    ''' Adds a bill row's code and rate to List and, for a group, its members with rate 0, opening
+    ''' groups as deep as btnTR_Click lists them. Codes are as Tests.TestID holds them: "G" and the
     ''' group ID, or the TestDetails ID.
     ''' </summary>
     Private Sub ExpandTest(ByVal Code As String, ByVal Rate As String, ByVal List As List(Of String()), ByVal Level As Integer)
         List.Add({Code, Rate})
-        If Mid(Code, 1, 1) = "G" And Level < 3 Then
+        If Mid(Code, 1, 1) = "G" And Level <= 3 Then
             For Each Member As String In TestGroup.GetTestsFromGroup(Mid(Code, 2)).Split(",")
                 If Member <> "" Then ExpandTest(If(Mid(Member, 1, 1) = "G", Member, Mid(Member, 2)), "0", List, Level + 1)
             Next
@@ -117,7 +117,7 @@ Partial Public Class FrmBill
     ''' <summary>
     ''' Brings Tests in line with DGW1: rows already there keep their results (and take a changed
     ''' rate), new tests and groups are written with their members, removed ones are deleted. The
-    ''' normal range is the child's, the female's or the general one, by the patient.
+    ''' normal range is the child's or the female's where the test has one, else the general one.
     ''' </summary>
     Private Sub SaveTests(ByVal BillNo As String)
         Dim NewTests As New List(Of String())
@@ -147,7 +147,7 @@ Partial Public Class FrmBill
                     cmd = New MySqlCommand("INSERT INTO `" & mdiform.ClientID & "`.`Tests` (`BillNo`,`TestID`,`TestName`,`Rate`,`Section`,`TestCode`,`Order`) SELECT @BillNo, @TestID, `GroupName`, @Rate, `Section`, `GroupCode`, @Order FROM `" & mdiform.ClientID & "`.`testgroup` WHERE `ID` = @ID;", cn)
                     cmd.Parameters.AddWithValue("@ID", Mid(t(0), 2))
                 Else
-                    cmd = New MySqlCommand("INSERT INTO `" & mdiform.ClientID & "`.`Tests` (`BillNo`,`TestID`,`TestName`,`Rate`,`Section`,`Unit`,`Range`,`Method`,`TestCode`,`Order`) SELECT @BillNo, @TestID, `Name`, @Rate, `Section`, `Units`, IF(@Child, `NormalC`, IF(@Female, `NormalF`, `NormalRanges`)), `Methord`, `TestCode`, @Order FROM `" & mdiform.ClientID & "`.`TestDetails` WHERE `TestID` = @ID;", cn)
+                    cmd = New MySqlCommand("INSERT INTO `" & mdiform.ClientID & "`.`Tests` (`BillNo`,`TestID`,`TestName`,`Rate`,`Section`,`Unit`,`Range`,`Method`,`TestCode`,`Order`) SELECT @BillNo, @TestID, `Name`, @Rate, `Section`, `Units`, IF(@Child AND `NormalC` <> '', `NormalC`, IF(@Female AND `NormalF` <> '', `NormalF`, `NormalRanges`)), `Methord`, `TestCode`, @Order FROM `" & mdiform.ClientID & "`.`TestDetails` WHERE `TestID` = @ID;", cn)
                     cmd.Parameters.AddWithValue("@ID", t(0))
                 End If
                 cmd.Parameters.AddWithValue("@BillNo", BillNo)
@@ -386,7 +386,7 @@ Partial Public Class FrmBill
     End Sub
 
     Private Sub TxtDiscount_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtDiscount.TextChanged
-        If mdiform.AutoRecieve.ToLower = "yes" And newBill = True Then ''Auto Recieve
+        If newBill = True AndAlso mdiform.AutoRecieve.ToLower = "yes" Then ''Auto Recieve
             If Not Val(TxtDiscount.Text) = 0 Then DgPAY.Rows(0).Cells(1).Value = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
         End If
         DiscountChanged = True
