@@ -18,7 +18,7 @@ Public Class FrmSettings
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`Settings` ORDER BY `Item`;"
         Try
             cn.Open()
@@ -30,6 +30,8 @@ Public Class FrmSettings
             DGW1.AutoGenerateColumns = True
             DGW1.DataSource = DT
             DGW1.Refresh()
+            DGW1.Columns(0).ReadOnly = True
+            DGW1.Columns(0).Width = 40
             DGW1.Columns("Item").Width = 250
             DGW1.Columns("Value").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             cn.Close()

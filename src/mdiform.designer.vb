@@ -805,7 +805,6 @@ Partial Class mdiform
         'CbcPort
         '
         Me.CbcPort.PortName = "COM2"
-        Me.CbcPort.ReceivedBytesThreshold = 30
         '
         'CBCTimer
         '
