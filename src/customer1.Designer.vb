@@ -9,6 +9,9 @@ Partial Class customer1
 
     Public Sub New()
         InitializeComponent()
+        ' Set before the window is made: set first in Load, the window is made a second time and the
+        ' first one stays on screen over the form, and after Close it still takes paint and mouse messages.
+        MdiParent = mdiform
     End Sub
 
     'Form overrides dispose to clean up the component list.

@@ -82,6 +82,8 @@ Partial Public Class customer1
         cbodr.AutoCompleteCustomSource = mdiform.AutoDr
         cusAdd.AutoCompleteCustomSource = mdiform.AutoLoc
         DgwTests.Visible = False
+        ' The test search box floats over the bill grid, which is made after it.
+        TxtTests.BringToFront()
 
         If mdiform.AutoPrint = "yes" Then
             ChkPrint.Checked = True

@@ -58,6 +58,13 @@ Public Class frmDrBooking
     ''' </summary>
     Private Loaded As Boolean
 
+    Public Sub New()
+        InitializeComponent()
+        ' Set before the window is made, as customer1 does: set first in Load, the first window stays
+        ' behind after Close and still takes paint and mouse messages.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub frmDrBooking_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.MdiParent = mdiform
         Me.Left = 0

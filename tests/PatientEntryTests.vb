@@ -9,11 +9,7 @@ Public Class PatientEntryTests
     ' The main window unlocked at the given feature level, and customer1 opened anew by F3 (Patient Entry).
     Private Shared Function Entry(Optional ByVal features As String = "1") As customer1
         License()
-        Dim errors = String.Join(vbLf, LoopErrors) : LoopErrors.Clear()
-        Assert.True(errors = "", errors)
         Return Run(Function()
-                       RemoveHandler Application.ThreadException, AddressOf OnLoopError
-                       AddHandler Application.ThreadException, AddressOf OnLoopError
                        Dim m As mdiform = jalmeTo.My.MyProject.Forms.mdiform
                        If Not m.Visible Then m.Show()
                        If m.LicPanel.Visible Or Not m.BtnGo.Enabled Then m.ExtendLicense()
@@ -22,16 +18,6 @@ Public Class PatientEntryTests
                        Return jalmeTo.My.MyProject.Forms.customer1
                    End Function)
     End Function
-
-    ' Under Mono an MDI child that was closed (F3 closes customer1 and opens a new one) still gets paint and mouse
-    ' messages, which throw ObjectDisposedException in the message loop; those pass, any other error of the loop
-    ' fails the next test.
-    Private Shared ReadOnly LoopErrors As New List(Of Exception)
-
-    Private Shared Sub OnLoopError(ByVal sender As Object, ByVal e As Threading.ThreadExceptionEventArgs)
-        Dim gone = TryCast(e.Exception, ObjectDisposedException)
-        If gone Is Nothing OrElse Not gone.ObjectName.StartsWith("jalmeTo.") Then LoopErrors.Add(e.Exception)
-    End Sub
 
     ' Calls a private method of the form as the program (or its event) would.
     Private Shared Function Invoke(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
