@@ -98,6 +98,12 @@ Partial Public Class FrmBill
         PaymentChanged = False
         BtnReport.Visible = (ActBillNumber <> "")
         btnTR.Visible = (ActBillNumber <> "")
+        If DGW1.Rows.Count = 0 Then
+            TxtTests.Left = 72
+            TxtTests.Top = 276
+        Else
+            ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+        End If
     End Sub
 
     ''' <summary>
@@ -237,7 +243,8 @@ Partial Public Class FrmBill
                     Exit For
                 End If
             Next
-            PrintDocument1.DefaultPageSettings.Landscape = False
+            ' The bill page is drawn 770 wide and 550 high: A5 turned on its side.
+            PrintDocument1.DefaultPageSettings.Landscape = True
             PrintDocument1.Print()
         Else
             PrintSmall()

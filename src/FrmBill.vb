@@ -16,6 +16,9 @@ Partial Public Class FrmBill
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        ' A child of the main window before its window is made: made a child only in Load, Mono makes
+        ' the window twice, and the first one, repainted after the form is closed, stops the program.
+        MdiParent = mdiform
     End Sub
 
     'Form overrides dispose to clean up the component list.
