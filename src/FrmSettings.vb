@@ -1,13 +1,11 @@
-Imports MySql.Data.MySqlClient
-
 ''' <summary>
 ''' Application Settings: lists the Settings Item/Value rows that mdiform.LoadSettings reads and
 ''' writes the grid's edits back through a bound DataTable.
 ''' </summary>
 Public Class FrmSettings
     Dim Query As String
-    Dim cn As New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
-    Dim da As MySqlDataAdapter
+    Dim cn As New MySql.Data.MySqlClient.MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")
+    Dim da As MySql.Data.MySqlClient.MySqlDataAdapter
     Dim DT As New DataTable
     Dim dataChanged As Boolean = False
 
@@ -22,11 +20,11 @@ Public Class FrmSettings
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`Settings` ORDER BY `Item`;"
         Try
             cn.Open()
-            Dim cmdr As New MySqlCommand(Query, cn)
-            da = New MySqlDataAdapter(cmdr)
+            Dim cmdr As New MySql.Data.MySqlClient.MySqlCommand(Query, cn)
+            da = New MySql.Data.MySqlClient.MySqlDataAdapter(cmdr)
             da.Fill(DT)
             ' The builder gives da the INSERT, UPDATE and DELETE commands that Save uses.
-            Dim scb As New MySqlCommandBuilder(da)
+            Dim scb As New MySql.Data.MySqlClient.MySqlCommandBuilder(da)
             DGW1.AutoGenerateColumns = True
             DGW1.DataSource = DT
             DGW1.Refresh()
@@ -35,7 +33,7 @@ Public Class FrmSettings
             DGW1.Columns("Item").Width = 250
             DGW1.Columns("Value").AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             cn.Close()
-        Catch myerror As MySqlException
+        Catch myerror As MySql.Data.MySqlClient.MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message,
                "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
         Finally
@@ -50,7 +48,7 @@ Public Class FrmSettings
             da.Update(DT)
             MsgBox("Data saved Successfully")
             dataChanged = False
-        Catch myerror As MySqlException
+        Catch myerror As MySql.Data.MySqlClient.MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message,
                           "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
         End Try
