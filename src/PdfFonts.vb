@@ -3,7 +3,7 @@ Imports PdfSharp.Fonts
 
 ''' <summary>
 ''' PDFsharp reads the bytes of a font through Windows' GDI, which Mono does not have. On Unix this resolver
-''' gives it the font file that fontconfig matches for the family and style, as the screen's fonts are matched.
+''' gives it the TrueType file that fontconfig matches for the family and style, as the screen's fonts are matched.
 ''' </summary>
 Public Class PdfFonts
     Implements IFontResolver
@@ -41,7 +41,7 @@ Public Class PdfFonts
     End Function
 
     Public Function GetFont(ByVal faceName As String) As Byte() Implements IFontResolver.GetFont
-        Dim pattern As IntPtr = FcNameParse(faceName)
+        Dim pattern As IntPtr = FcNameParse(faceName & ":fontformat=TrueType")
         FcConfigSubstitute(IntPtr.Zero, pattern, 0)
         FcDefaultSubstitute(pattern)
         Dim result As Integer
