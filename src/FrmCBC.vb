@@ -25,6 +25,12 @@ Public Class FrmCBC
     Public vWBC As String
     Dim tSID As String
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmCBC_Load(sender As Object, e As EventArgs) Handles Me.Load
         Me.MdiParent = mdiform
         Me.Left = 0

@@ -21,6 +21,12 @@ Public Class FrmPayments
         Me.BringToFront()
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmPayments_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.MdiParent = mdiform
         Me.Left = 50

@@ -13,6 +13,12 @@ Partial Public Class FrmStatements
     ''' Sets the connection and the print font from the report settings, starts both dates on
     ''' today, then opens the DAILY STATEMENT once formLoaded lets the views run.
     ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmStatements_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.MdiParent = mdiform
         cn = New MySqlConnection("server=" & mdiform.IPAddress & ";Port=" & mdiform.MySQLPort & ";user id=laboratory;password=YOUR_PASSWORD;database=scanning")

@@ -134,6 +134,12 @@ Public Class NoteCount
 
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
+        MdiParent = mdiform
+    End Sub
+
     Private Sub NoteCount_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The window is docked inside the MDI parent and pinned to its top-left corner each time
         ' it loads.

@@ -230,6 +230,8 @@ Partial Public Class tech
     End Sub
     Public Sub New()
         InitializeComponent()
+        ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
+        MdiParent = mdiform
     End Sub
     Private Sub ShowHeader_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHeader.CheckedChanged
         ShowHead = ShowHeader.Checked
