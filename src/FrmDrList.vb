@@ -61,7 +61,7 @@ Public Class FrmDrList
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         If Me.Text = "DefaultValues" Then
             Query = "SELECT * FROM `" & mdiform.ClientID & "`.`" & Me.Text & "` where `Test` Like @Search Order By Test;"
         ElseIf Me.Text = "Location" Then
@@ -233,9 +233,9 @@ Public Class FrmDrList
         ' The check ignores case and surrounding spaces. Cancel returns an empty string, so
         ' nothing is deleted.
         If Trim(Ans).ToLower = "YES".ToLower Then
-            ' Removing the grid row marks the bound DataRow as deleted, and Update then sends the
-            ' DELETE.
-            DGW1.Rows.Remove(DGW1.CurrentRow)
+            ' Deleting the grid row's bound item marks its DataRow as deleted (and drops the grid
+            ' row), and Update then sends the DELETE.
+            CType(DGW1.CurrentRow.DataBoundItem, DataRowView).Delete()
             da.Update(DT)
         End If
     End Sub
@@ -254,9 +254,9 @@ Public Class FrmDrList
     End Sub
 
     ''' <summary>
-    ''' EndEdit commits the value still being typed into the DataTable, otherwise Update would not
-    ''' see the last edit. Nulls are then replaced with an empty string or 0, and only database
-    ''' errors are caught here.
+    ''' EndEdit commits the value still being typed into the DataTable and EndCurrentEdit ends the
+    ''' row's edit, otherwise Update would not see the last edit. Nulls are then replaced with an
+    ''' empty string or 0, and only database errors are caught here.
     ''' </summary>
     Private Sub BtnSave_Click_1(sender As System.Object, e As System.EventArgs) Handles BtnSave.Click
         Try
@@ -264,6 +264,7 @@ Public Class FrmDrList
             Dim c As DataColumn
             'Get rid of empty cells
             DGW1.EndEdit()
+            Me.BindingContext(DT).EndCurrentEdit()
 
             For Each r In DT.Rows
                 For Each c In DT.Columns

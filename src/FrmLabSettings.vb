@@ -38,7 +38,7 @@ Public Class FrmLabSettings
         ' Columns are cleared as well as rows so that Fill rebuilds the schema from the SELECT
         ' each time.
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         ' The column order here fixes the grid indexes used below: 0 ID, 1 Name, 2 Address, 3
         ' Phone, 4 Email, 5 Timing, 6 EmailPassword, 7 Header, 8 Footer.
         Query = "SELECT ID,Name, Address,Phone, Email,Timing, EmailPassword,Header, Footer FROM `" & mdiform.ClientID & "`.`Client`;"
@@ -96,6 +96,7 @@ Public Class FrmLabSettings
 
             'DO NOT forget to End Current Edit on DATA DATA!!!
             DGW1.EndEdit()
+            Me.BindingContext(DT).EndCurrentEdit()
 
             da.Update(DT)
             MsgBox("Data saved Successfully")
@@ -210,7 +211,7 @@ Public Class FrmLabSettings
         ' dropped by DT.Clear.
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT ID,Name, Address,Phone, Email,Timing, EmailPassword,Header, Footer FROM `" & mdiform.ClientID & "`.`Client`;"
 
         Try
@@ -281,7 +282,7 @@ Public Class FrmLabSettings
         ' Same reload as after adding an image; unsaved grid edits are dropped here too.
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT ID,Name, Address,Phone, Email,Timing, EmailPassword,Header, Footer FROM `" & mdiform.ClientID & "`.`Client`;"
 
         Try
@@ -366,7 +367,7 @@ Public Class FrmLabSettings
         ' Load.
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT ID,Name, Address,Phone, Email,Timing, EmailPassword,Header, Footer FROM `" & mdiform.ClientID & "`.`Client`;"
 
         Try
@@ -432,7 +433,7 @@ Public Class FrmLabSettings
         ' Reload after removing the footer; unsaved grid edits are dropped here as well.
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT ID,Name, Address,Phone, Email,Timing, EmailPassword,Header, Footer FROM `" & mdiform.ClientID & "`.`Client`;"
 
         Try
@@ -471,5 +472,18 @@ Public Class FrmLabSettings
             'Close the connection to the database in here so you know where it is closed
             cn.Dispose()
         End Try
+    End Sub
+    ''' <summary>
+    ''' Some runtimes leave byte-array columns out when the grid generates its columns. The image
+    ''' columns are put back, hidden as the code hides them, in their place (again after a reload,
+    ''' which keeps them at the front), so the column indexes used above hold everywhere.
+    ''' </summary>
+    Private Sub DGW1_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles DGW1.DataBindingComplete
+        For Each c As DataColumn In DT.Columns
+            If c.DataType Is GetType(Byte()) AndAlso DGW1.Columns.Contains(c.ColumnName) AndAlso DGW1.Columns(c.ColumnName).Index <> c.Ordinal Then DGW1.Columns.Remove(c.ColumnName)
+        Next
+        For Each c As DataColumn In DT.Columns
+            If c.DataType Is GetType(Byte()) AndAlso Not DGW1.Columns.Contains(c.ColumnName) Then DGW1.Columns.Insert(c.Ordinal, New DataGridViewImageColumn With {.Name = c.ColumnName, .DataPropertyName = c.ColumnName, .Visible = False})
+        Next
     End Sub
 End Class

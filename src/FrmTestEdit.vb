@@ -43,13 +43,13 @@ Public Class FrmTestEdit
         DGW1.Height = Me.Height - 150
     End Sub
     Private Sub LoadTests(ByVal tFilter As String)
-        ' The old columns are dropped and the grid is rebound before the refill, so
+        ' The old columns are dropped and the grid is unbound before the refill and bound again after it, so
         ' AutoGenerateColumns builds the columns again from the new result. A new adapter is made
         ' on each load.
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`TestDetails` where `Section` like @Section order by `Name` Asc;"
         Try
             cn.Open()
@@ -107,6 +107,7 @@ Public Class FrmTestEdit
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
         Try
             DGW1.EndEdit()
+            Me.BindingContext(DT).EndCurrentEdit()
 
             ' NULL cells are written as "" for string columns and 0 for all others before saving,
             ' so the database gets empty or zero values instead of NULL.
@@ -194,7 +195,7 @@ Public Class FrmTestEdit
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`TestDetails` where `Name` like @Name and `Section` like @Section order by `Name` Asc;"
         Try
             cn.Open()
@@ -283,9 +284,9 @@ Public Class FrmTestEdit
         ' default "NO" means pressing Enter cancels.
         Dim TestName As Object = InputBox("Type ""YES"" to delete the below test: " & vbCrLf & vbCrLf & DGW1.CurrentRow.Cells(1).Value, "Delete Test", "NO")
         If Trim(TestName).ToLower = "YES".ToLower Then
-            ' Removing the grid row marks its DataRow as deleted. The Update that follows sends
+            ' Deleting the grid row's bound item marks its DataRow as deleted. The Update that follows sends
             ' the DELETE at once, together with any other edits still pending in DT.
-            DGW1.Rows.Remove(DGW1.CurrentRow)
+            CType(DGW1.CurrentRow.DataBoundItem, DataRowView).Delete()
             da.Update(DT)
         End If
     End Sub

@@ -15,7 +15,7 @@ Public Class FrmUsers
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
-        DGW1.DataSource = DT
+        DGW1.DataSource = Nothing
         Query = "SELECT * FROM `" & mdiform.ClientID & "`.`Login` ;"
         Try
             cn.Open()
@@ -128,6 +128,7 @@ Public Class FrmUsers
     Private Sub BtnSave_Click(sender As System.Object, e As System.EventArgs) Handles BtnSave.Click
         Try
             DGW1.EndEdit()
+            Me.BindingContext(DT).EndCurrentEdit()
             da.Update(DT)
         Catch myerror As MySql.Data.MySqlClient.MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
@@ -215,5 +216,18 @@ Public Class FrmUsers
             PctSign.Image = Nothing
 
         End If
+    End Sub
+    ''' <summary>
+    ''' Some runtimes leave byte-array columns out when the grid generates its columns. The image
+    ''' columns are put back, hidden as the code hides them, in their place (again after a reload,
+    ''' which keeps them at the front), so the column indexes used above hold everywhere.
+    ''' </summary>
+    Private Sub DGW1_DataBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles DGW1.DataBindingComplete
+        For Each c As DataColumn In DT.Columns
+            If c.DataType Is GetType(Byte()) AndAlso DGW1.Columns.Contains(c.ColumnName) AndAlso DGW1.Columns(c.ColumnName).Index <> c.Ordinal Then DGW1.Columns.Remove(c.ColumnName)
+        Next
+        For Each c As DataColumn In DT.Columns
+            If c.DataType Is GetType(Byte()) AndAlso Not DGW1.Columns.Contains(c.ColumnName) Then DGW1.Columns.Insert(c.Ordinal, New DataGridViewImageColumn With {.Name = c.ColumnName, .DataPropertyName = c.ColumnName, .Visible = False})
+        Next
     End Sub
 End Class

@@ -101,6 +101,8 @@ Public Class TestGroup
 
     Private Sub loadTestsAndGroups()
         DgwTests.Rows.Clear()
+        ' Enter and Esc in the list hide it; each new search shows it again.
+        DgwTests.Visible = True
         ' Prefix search on name or code: "CB" becomes "CB%", and a % or _ typed by the user acts
         ' as a wildcard. Groups are listed before tests, and the tag in column 4 tells BtnSave
         ' which prefix to write.
@@ -388,7 +390,6 @@ Public Class TestGroup
             End If
 
             Index = InStr(Index, TestString, ",")
-            Index = Index + 1
 
         Next
     End Sub
@@ -632,7 +633,6 @@ Public Class TestGroup
                     End If
                 End If
                 Index = InStr(Index, gTests, ",")
-                Index = Index + 1
             Next
         End If
         Return isSTR
