@@ -210,6 +210,13 @@ Public Class FrmDrList
     Private Sub CboDr_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmDrList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.MdiParent = mdiform
         Me.Left = 50

@@ -25,6 +25,13 @@ Public Class FrmLabSettings
 
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmLabSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Width is derived from the parent form, e.g. a parent Panel1.Left of 1000 gives a width
         ' of 985.

@@ -133,6 +133,13 @@ Public Class FrmTestEdit
         End Try
     End Sub
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmTestEdit_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The form fills the MDI area to the left of Panel1 and above the status strip, with
         ' margins of 15 and 40.

@@ -5,6 +5,13 @@ Public Class FrmUsers
     Dim read As MySqlDataReader
     Dim da As MySqlDataAdapter
     Dim DT As New DataTable
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub FrmUsers_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Me.MdiParent = mdiform
         Me.Left = 50

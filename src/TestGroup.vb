@@ -42,6 +42,13 @@ Public Class TestGroup
             cn.Dispose()
         End Try
     End Sub
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     ''' <summary>
     ''' The designer places GrpTests at (836, 272). Moving it to the origin lets the lookup panel
     ''' cover the group grids when BtnAdd shows it.

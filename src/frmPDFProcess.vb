@@ -9,6 +9,13 @@ Public Class frmPDFProcess
     Dim Footer As System.IO.MemoryStream
     Dim PDFFileName As String = ""
 
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made: set first in Load, the window is
+        ' made a second time, which can hang while another child is maximized.
+        MdiParent = mdiform
+    End Sub
+
     Private Sub frmPDFProcess_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The form is sized to fit left of mdiform.Panel1 and above its status strip.
         Me.MdiParent = mdiform

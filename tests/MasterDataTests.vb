@@ -161,7 +161,11 @@ Public Class MasterDataTests
         Assert.Equal("T6,T1,G1,", Scalar("SELECT Tests FROM scanning.testgroup WHERE ID=@p0;", id))
         Assert.Equal("MD fasting sample", Scalar("SELECT Comments FROM scanning.testgroup WHERE ID=@p0;", id))
         Close(f)
-        Assert.Equal("T6,T1,G1,", Run(Function() New TestGroup().GetTestsFromGroup(id)))
+        Assert.Equal("T6,T1,G1,", Run(Function()
+                                          Using g As New TestGroup()
+                                              Return g.GetTestsFromGroup(id)
+                                          End Using
+                                      End Function))
         ' Opened again, the group lists its members in the saved order.
         f = OpenGroup("MD Renal Panel")
         Assert.Equal({"Serum Creatinine", "Haemoglobin", "CBC"}, Run(Function() Column(f.DgwTestList, 1)))
