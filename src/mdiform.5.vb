@@ -102,7 +102,8 @@ Partial Public Class mdiform
     ''' <summary>
     ''' Takes what the analyser sent: CbcPort's data when the port is open, else what is already in
     ''' readBuffer. A Mindray result message (HL7 v2, VT ... FS CR) is stored once it is whole: the OBR
-    ''' sample number (the bill number) into mispa.Sample and each numeric OBX value into mispa.tests.
+    ''' sample number (the bill number) into mispa.Sample and each numeric OBX value into mispa.tests, where the
+    ''' PDF report reads them, and the same into sysmex.sample and sysmex.tests, where FrmCBC and tech's CBC button do.
     ''' </summary>
     Private Sub CBCTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBCTimer.Tick
         If comOpen Then
@@ -126,12 +127,14 @@ Partial Public Class mdiform
                 If f(0) = "OBR" AndAlso f.Length > 3 Then
                     ' A sample sent again replaces its earlier values.
                     seq = f(3)
-                    CBCQuery = "DELETE FROM `mispa`.`tests` WHERE `SEQ`=@seq; INSERT INTO `mispa`.`Sample` (`SEQ`, `SID`, `PID`, `Date`) VALUES (@seq, @seq, @seq, NOW());"
+                    CBCQuery = "DELETE FROM `mispa`.`tests` WHERE `SEQ`=@seq; INSERT INTO `mispa`.`Sample` (`SEQ`, `SID`, `PID`, `Date`) VALUES (@seq, @seq, @seq, NOW());" &
+                        "DELETE `t` FROM `sysmex`.`tests` `t` JOIN `sysmex`.`sample` `s` ON `t`.`SID`=`s`.`ID` WHERE `s`.`SID`=@seq; DELETE FROM `sysmex`.`sample` WHERE `SID`=@seq; INSERT INTO `sysmex`.`sample` (`SID`, `Date`) VALUES (@seq, NOW());"
                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(CBCQuery, CBCcn)
                     cmd.Parameters.AddWithValue("@seq", seq)
                     cmd.ExecuteNonQuery()
                 ElseIf f(0) = "OBX" AndAlso f.Length > 8 AndAlso seq <> "" AndAlso f(2) = "NM" Then
-                    CBCQuery = "INSERT INTO `mispa`.`tests` (`SEQ`, `TestName`, `TestCode`, `Value`, `Unit`, `Range`, `Flag`, `Order`) VALUES (@seq, @code, @code, @value, @unit, @range, @flag, @order);"
+                    CBCQuery = "INSERT INTO `mispa`.`tests` (`SEQ`, `TestName`, `TestCode`, `Value`, `Unit`, `Range`, `Flag`, `Order`) VALUES (@seq, @code, @code, @value, @unit, @range, @flag, @order);" &
+                        "INSERT INTO `sysmex`.`tests` (`SID`, `TestName`, `TestCode`, `Value`, `Unit`, `Range`, `Flag`) SELECT MAX(`ID`), @code, @code, @value, @unit, @range, @flag FROM `sysmex`.`sample` WHERE `SID`=@seq;"
                     Dim cmd As New MySql.Data.MySqlClient.MySqlCommand(CBCQuery, CBCcn)
                     cmd.Parameters.AddWithValue("@seq", seq)
                     cmd.Parameters.AddWithValue("@code", Mid(f(3), InStr(f(3), "^") + 1).Split("^"c)(0))
@@ -140,7 +143,8 @@ Partial Public Class mdiform
                     cmd.Parameters.AddWithValue("@range", f(7))
                     cmd.Parameters.AddWithValue("@flag", f(8))
                     cmd.Parameters.AddWithValue("@order", Val(f(1)))
-                    n += cmd.ExecuteNonQuery()
+                    cmd.ExecuteNonQuery()
+                    n += 1
                 End If
             Next
             CBCcn.Close()

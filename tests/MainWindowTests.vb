@@ -449,6 +449,8 @@ Public Class MainWindowTests
         Dim values As DataTable = Table("SELECT * FROM mispa.tests WHERE SEQ=@p0 ORDER BY `Order`;", bill)
         Assert.Equal({"WBC", "HGB", "PLT"}, values.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TestCode"))).ToArray())
         Assert.Equal("11.2|g/dL|13.0-17.0|L", String.Join("|", values.Rows(1)("Value"), values.Rows(1)("Unit"), values.Rows(1)("Range"), values.Rows(1)("Flag")))
+        ' tech's CBC button reads the value for the bill as its GetCBCValues asks for it.
+        Assert.Equal("11.2", CStr(Scalar("SELECT `Value` FROM sysmex.tests where `Tests`.`Sid`=(select `id` from sysmex.sample where `sid`=@p0 Limit 1) and `Tests`.`TestCode`= @p1;", bill, "HGB ")))
     End Sub
 
     <Fact>
