@@ -58,6 +58,7 @@ Public Class FrmDrList
     Private Sub LoadDoctors()
         ' The form caption decides which table is loaded. Clearing the columns keeps the previous
         ' table's columns from surviving when the caption changes.
+        DT = New DataTable
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()

@@ -40,6 +40,7 @@ Public Class FrmLabSettings
         Me.Left = 0
         Me.Top = 0
         Me.Width = mdiform.Panel1.Left - 15
+        DT = New DataTable
         DT.Clear()
         da = Nothing
         ' Columns are cleared as well as rows so that Fill rebuilds the schema from the SELECT
@@ -213,6 +214,7 @@ Public Class FrmLabSettings
             cn.Dispose()
         End Try
         '******Refresh Gridview**************
+        DT = New DataTable
         DT.Clear()
         ' This reload repeats the Load query and column setup; any grid edits not yet saved are
         ' dropped by DT.Clear.
@@ -285,6 +287,7 @@ Public Class FrmLabSettings
             cn.Dispose()
         End Try
         '******Refresh Gridview**************
+        DT = New DataTable
         DT.Clear()
         ' Same reload as after adding an image; unsaved grid edits are dropped here too.
         da = Nothing
@@ -369,6 +372,7 @@ Public Class FrmLabSettings
             cn.Dispose()
         End Try
         '******Refresh Gridview**************
+        DT = New DataTable
         DT.Clear()
         ' Reload after the footer upload; the column layout must match the header handlers and
         ' Load.
@@ -436,6 +440,7 @@ Public Class FrmLabSettings
             cn.Dispose()
         End Try
         '******Refresh Gridview**************
+        DT = New DataTable
         DT.Clear()
         ' Reload after removing the footer; unsaved grid edits are dropped here as well.
         da = Nothing

@@ -43,9 +43,10 @@ Public Class FrmTestEdit
         DGW1.Height = Me.Height - 150
     End Sub
     Private Sub LoadTests(ByVal tFilter As String)
-        ' The old columns are dropped and the grid is unbound before the refill and bound again after it, so
-        ' AutoGenerateColumns builds the columns again from the new result. A new adapter is made
-        ' on each load.
+        ' A new table takes the old one's place and the grid is unbound before the refill and
+        ' bound again after it, so AutoGenerateColumns builds the columns again from the new
+        ' result. A new adapter is made on each load.
+        DT = New DataTable
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()
@@ -199,6 +200,7 @@ Public Class FrmTestEdit
         gridRow = i
       End Sub
     Private Sub FilterTests()
+        DT = New DataTable
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()

@@ -19,6 +19,7 @@ Public Class FrmUsers
         LoadLogin()
     End Sub
     Private Sub LoadLogin()
+        DT = New DataTable
         DT.Clear()
         da = Nothing
         DT.Columns.Clear()

@@ -253,7 +253,12 @@ Public Class MasterDataTests
 
     <Fact>
     Public Sub DrList_Location_AddsFiltersAndDeletes()
-        Dim f = Open(Of FrmDrList)("Location")
+        ' The menu item turns the open Doctors list, its Phone cell current, into the Location list.
+        Dim f = Open(Of FrmDrList)("Doctors")
+        Run(Sub()
+                f.DGW1.CurrentCell = f.DGW1.Rows(1).Cells(3)
+                f.Text = "Location"
+            End Sub)
         Assert.Equal(2, Run(Function() f.DGW1.Columns.Count))
         Answers("MD Kakkanad")
         Run(Sub() f.BtnAdd.PerformClick())
@@ -301,6 +306,7 @@ Public Class MasterDataTests
         Dim f = Open(Of FrmTestEdit)()
         Assert.Contains("Haemoglobin", Run(Function() Column(f.DGW1, 1)))
         Run(Sub()
+                f.DGW1.CurrentCell = f.DGW1.Rows(2).Cells(8)
                 f.TxtSearch.Text = "md f"
                 f.BtnSearch.PerformClick()
             End Sub)
