@@ -442,8 +442,9 @@ Public Class TestGroup
             If read.HasRows Then
                 DGW1.Rows.Clear()
                 Do While read.Read
-                    ' Show is read through Val so the check box column gets a number.
-                    DGW1.Rows.Add(Trim(read.Item("ID")), Trim(read.Item("GroupName")), Trim(read.Item("Section")), Trim(read.Item("GroupCode")), Trim(read.Item("Rate")), Val(read.Item("Show")))
+                    ' Show is read through Val and CBool so the check box column gets a tick for any
+                    ' non-zero number.
+                    DGW1.Rows.Add(Trim(read.Item("ID")), Trim(read.Item("GroupName")), Trim(read.Item("Section")), Trim(read.Item("GroupCode")), Trim(read.Item("Rate")), CBool(Val(read.Item("Show"))))
                 Loop
                 GroupLoaded = True
             End If
@@ -484,7 +485,7 @@ Public Class TestGroup
         If Not TestList = "" Then
             ' FindGroupInGroup looks only inside subgroups, not at the items themselves, so the
             ' group's own G item is checked here first.
-            If TestList.Contains("G" + Trim(SelectedGroup)) Then
+            If TestList.Contains("G" + Trim(SelectedGroup) + ",") Then
                 MsgBox("Group Repeats. Please correct and continue...")
             Else
                 ' Goes one level deep. For each subgroup in the list, it reads that subgroup's

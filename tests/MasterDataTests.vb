@@ -178,6 +178,7 @@ Public Class MasterDataTests
         Dim f = Open(Of TestGroup)()
         Run(Sub()
                 Dim r As Integer = RowOf(f.DGW1, 1, "MD Thyroid")
+                Assert.Equal(True, f.DGW1.Rows(r).Cells(5).FormattedValue)
                 Edit(f.DGW1, r, 2, "ENDOCRINOLOGY")
                 Edit(f.DGW1, r, 3, "MDT3T4")
                 Edit(f.DGW1, r, 4, "450")
@@ -219,6 +220,17 @@ Public Class MasterDataTests
         Run(Sub() f.BtnSave.PerformClick())
         Assert.Equal("Group Repeats. Please correct and continue...", LastMessage())
         Assert.Equal("T5,", Scalar("SELECT Tests FROM scanning.testgroup WHERE ID=@p0;", outer))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub TestGroup_TakesAMemberGroupWhoseIdBeginsWithItsOwn()
+        Exec("INSERT INTO scanning.testgroup (ID, GroupName, Section, GroupCode) VALUES (700,'MD Parent','BIOCHEMISTRY','MDPAR'),(7000,'MD Child','BIOCHEMISTRY','MDCHI');")
+        Dim f = OpenGroup("MD Parent")
+        Pick(f, "MDCHI")
+        Run(Sub() f.BtnSave.PerformClick())
+        Assert.Equal("Group Successfully Updated", LastMessage())
+        Assert.Equal("G7000,", Scalar("SELECT Tests FROM scanning.testgroup WHERE ID=700;"))
         Close(f)
     End Sub
 
