@@ -1,6 +1,6 @@
 ' Stand-in for the commercial Spire.Pdf library, which no package registry serves.
 ' Only the members frmPDFProcess calls: load a PDF, stamp images onto its pages and save it, all through PDFsharp.
-' SaveAsImage would need a PDF renderer: here it is a plain stand-in that returns a blank page-sized image with the stamped images drawn where they were placed.
+' SaveAsImage would need a PDF renderer: here it is a plain stand-in that returns a blank page-sized image.
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf.IO
 
@@ -29,15 +29,12 @@ Namespace Spire.Pdf
             End Get
         End Property
 
-        ' Stand-in: no renderer here, so the page comes back as a blank image of its size, with the images stamped on it.
+        ' Stand-in: no renderer here, so the page comes back as a blank image of its size.
         Public Function SaveAsImage(ByVal pageIndex As Integer) As Image
             Dim p As PdfSharp.Pdf.PdfPage = doc.Pages(pageIndex)
             Dim bmp As New Bitmap(CInt(p.Width.Point), CInt(p.Height.Point))
             Using g As Global.System.Drawing.Graphics = Global.System.Drawing.Graphics.FromImage(bmp)
                 g.Clear(Color.White)
-                For Each st As KeyValuePair(Of Graphics.PdfImage, RectangleF) In pageList(pageIndex).Canvas.Stamps
-                    g.DrawImage(st.Key.Src, st.Value)
-                Next
             End Using
             Return bmp
         End Function
@@ -67,20 +64,18 @@ End Namespace
 Namespace Spire.Pdf.Graphics
     Public Class PdfImage
         Friend Img As XImage
-        Friend Src As Image
 
         Public Shared Function FromImage(ByVal image As Image) As PdfImage
             Dim ms As New IO.MemoryStream()
             image.Save(ms, Imaging.ImageFormat.Png)
             ms.Position = 0
-            Return New PdfImage With {.Img = XImage.FromStream(ms), .Src = New Bitmap(image)}
+            Return New PdfImage With {.Img = XImage.FromStream(ms)}
         End Function
     End Class
 
     Public Class PdfCanvas
         Private ReadOnly page As PdfSharp.Pdf.PdfPage
         Private gfx As XGraphics
-        Friend ReadOnly Stamps As New List(Of KeyValuePair(Of PdfImage, RectangleF))
 
         Friend Sub New(ByVal page As PdfSharp.Pdf.PdfPage)
             Me.page = page
@@ -90,7 +85,6 @@ Namespace Spire.Pdf.Graphics
         Public Sub DrawImage(ByVal image As PdfImage, ByVal x As Single, ByVal y As Single, ByVal width As Single, ByVal height As Single)
             If gfx Is Nothing Then gfx = XGraphics.FromPdfPage(page, XGraphicsPdfPageOptions.Append)
             gfx.DrawImage(image.Img, x, y, width, height)
-            Stamps.Add(New KeyValuePair(Of PdfImage, RectangleF)(image, New RectangleF(x, y, width, height)))
         End Sub
 
         Friend Sub Close()
