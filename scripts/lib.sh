@@ -56,6 +56,15 @@ start_cups() {
     lpadmin -d PDF
 }
 
+# The mail and SMS stand-in (stubs/MailSms): mails and messages land in the folder given.
+start_mailsms() {
+    build stubs/MailSms/MailSms.vbproj
+    if ! (exec 3<>/dev/tcp/127.0.0.1/8025) 2>/dev/null; then
+        mkdir -p "$1"
+        mono "$ROOT/stubs/MailSms/bin/Debug/net48/MailSms.exe" "$1" >/dev/null 2>&1 &
+    fi
+}
+
 build() {
     dotnet build "$ROOT/$1" -nologo -v q -clp:ErrorsOnly
 }
