@@ -33,7 +33,7 @@ Public Class frmPDFProcess
         If System.IO.File.Exists(Application.UserAppDataPath & "\" & "header.jpg") Then
             ' Image.FromFile keeps header.jpg locked until img is disposed, which is why the
             ' change handler disposes img before overwriting the file.
-            img = Image.FromFile(Application.UserAppDataPath & "\" & "header.jpg")
+            img = Image.FromFile(System.IO.Path.Combine(Application.UserAppDataPath, "header.jpg"))
             PicHeader.BackgroundImage = img
         Else
             If Not IsNothing(Header) Then
@@ -61,7 +61,7 @@ Public Class frmPDFProcess
 
     Private Sub LoadFooter()
         If System.IO.File.Exists(Application.UserAppDataPath & "\" & "footer.jpg") Then
-            img1 = Image.FromFile(Application.UserAppDataPath & "\" & "footer.jpg")
+            img1 = Image.FromFile(System.IO.Path.Combine(Application.UserAppDataPath, "footer.jpg"))
             PicFooter.BackgroundImage = img1
         Else
 

@@ -369,10 +369,16 @@ Public Class MasterDataTests
     End Sub
 
     <Fact>
-    Public Sub PDFProcess_SavesTheHeaderAndFooterPositions()
+    Public Sub PDFProcess_SetsTheHeaderAndFooterImagesAndSavesTheirPositions()
         Dim f = Open(Of frmPDFProcess)()
+        Answers(Jpeg("ph.jpg", Color.Red, 320, 64), Jpeg("pf.jpg", Color.Blue, 320, 48))
         Run(Sub()
                 f.btnSettings.PerformClick()
+                f.btnChangeHeader.PerformClick()
+                f.bthChangeFooter.PerformClick()
+            End Sub)
+        Assert.Equal({New Size(320, 64), New Size(320, 48)}, Run(Function() {f.PicHeader.BackgroundImage.Size, f.PicFooter.BackgroundImage.Size}))
+        Run(Sub()
                 f.txtHTop.Text = "30" : f.txtHLeft.Text = "40" : f.txtHWidth.Text = "200" : f.TxtHHeight.Text = "50"
                 f.txtFTop.Text = "700" : f.txtFLeft.Text = "40" : f.txtFWidth.Text = "300" : f.txtFHeight.Text = "60"
                 f.BtnSave.PerformClick()
@@ -381,6 +387,7 @@ Public Class MasterDataTests
         f = Open(Of frmPDFProcess)()
         Try
             Assert.Equal({"30", "40", "200", "50", "700", "40", "300", "60"}, Run(Function() {f.txtHeaderTop.Text, f.txtHeaderLeft.Text, f.txtHeaderWidth.Text, f.txtHeaderHeight.Text, f.txtFooterTop.Text, f.txtFooterLeft.Text, f.txtFooterWidth.Text, f.txtFooterHeight.Text}))
+            Assert.Equal(New Size(320, 64), Run(Function() f.PicHeader.BackgroundImage.Size))
         Finally
             Run(Sub()
                     f.txtHTop.Text = "0" : f.txtHLeft.Text = "0" : f.txtHWidth.Text = "595" : f.TxtHHeight.Text = "100"
@@ -388,6 +395,8 @@ Public Class MasterDataTests
                     f.BtnSave.PerformClick()
                 End Sub)
             Close(f)
+            File.Delete(Path.Combine(Application.UserAppDataPath, "header.jpg"))
+            File.Delete(Path.Combine(Application.UserAppDataPath, "footer.jpg"))
         End Try
     End Sub
 
