@@ -232,6 +232,8 @@ Partial Public Class tech
         InitializeComponent()
         ' A child of the main window before its window is made (set first in Load, Mono makes the window twice).
         MdiParent = mdiform
+        ' Rows tall enough for the grid's 12 pt font and padding: Mono draws no text in a cell too low for it.
+        DGW1.RowTemplate.Height = 34
     End Sub
     Private Sub ShowHeader_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHeader.CheckedChanged
         ShowHead = ShowHeader.Checked
