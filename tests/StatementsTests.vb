@@ -30,6 +30,8 @@ Public Class StatementsTests
     ' hidden, so buttons are pressed with Click).
     Private Shared Function Main(ByVal status As Integer) As mdiform
         Dim m As mdiform = Global.jalmeTo.My.MyProject.Forms.mdiform
+        ' Shown once, as the program shows it: its child windows are made only when it is.
+        If Not m.Visible Then m.Show()
         m.IPAddress = "127.0.0.1" : m.MySQLPort = "3307" : m.Status = status
         Return m
     End Function
