@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
 
+<Assembly: TestCollectionOrderer("Tests.ByName", "Tests")>
+
 ' The test harness: one UI thread for every form, message boxes and other modal dialogs answered and recorded,
 ' the test database (127.0.0.1:3307, loaded by scripts/test from db/schema.sql) and its own licence row.
 Public Module Harness
@@ -146,3 +148,13 @@ Public Module Harness
         End Using
     End Function
 End Module
+
+' The test classes run in the order of their names, wherever the tests are built (xunit's own order follows the
+' assembly's path).
+Public Class ByName
+    Implements Xunit.ITestCollectionOrderer
+
+    Public Function OrderTestCollections(ByVal collections As IEnumerable(Of Xunit.Abstractions.ITestCollection)) As IEnumerable(Of Xunit.Abstractions.ITestCollection) Implements Xunit.ITestCollectionOrderer.OrderTestCollections
+        Return collections.OrderBy(Function(c) c.DisplayName, StringComparer.Ordinal)
+    End Function
+End Class
