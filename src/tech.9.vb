@@ -127,6 +127,7 @@ Partial Public Class tech
         drawFormat.LineAlignment = StringAlignment.Far
         Dim T As Action(Of String, Font, Single, Single) = Sub(s, f, x, y) g.DrawString(s, f, Brushes.Black, x, y, drawFormat)
         Dim Lines As Func(Of Object, String()) = Function(v) (v & "").Replace(",,", vbLf).Split(vbLf)
+        Dim FirstPage As Boolean = PrintSingle Or StartTest = 0
         If PrintSingle Then
             StartTest = PageSE(PrintPage - 1)
             PageNumber = PrintPage
@@ -137,17 +138,17 @@ Partial Public Class tech
         End If
         TMargin = mdiform.TopMargin
         BMargin = mdiform.BottomMargin
-        SetCustomerDetails(TxtSid.Text)
-        SetSignDetails()
-        SetHeaderNFooter()
-        If ShowHead And Not IsNothing(Header) Then
-            HeaderImage = Image.FromStream(Header)
-            g.DrawImage(HeaderImage, 0, 0, 600, TMargin - 15)
+        ' The patient, the signature and the letterhead are read once a print run, as PdfReport reads them once.
+        If FirstPage Then
+            SetCustomerDetails(TxtSid.Text)
+            SetSignDetails()
+            SetHeaderNFooter()
+            If Not IsNothing(Header) Then HeaderImage = Image.FromStream(Header)
+            If Not IsNothing(Footer) Then FooterImage = Image.FromStream(Footer)
+            If Not IsNothing(TechSign) Then Signature = Image.FromStream(TechSign)
         End If
-        If ShowHead And Not IsNothing(Footer) Then
-            FooterImage = Image.FromStream(Footer)
-            g.DrawImage(FooterImage, 0, 840 - BMargin, 600, BMargin)
-        End If
+        If ShowHead And Not IsNothing(Header) Then g.DrawImage(HeaderImage, 0, 0, 600, TMargin - 15)
+        If ShowHead And Not IsNothing(Footer) Then g.DrawImage(FooterImage, 0, 840 - BMargin, 600, BMargin)
 
         T("Name", pFont, 35, TMargin)
         T("Age/Sex", pFont, 35, TMargin + 15)
@@ -227,10 +228,7 @@ Partial Public Class tech
         Dim LastPage As Boolean = A >= DGW1.Rows.Count
         Dim Sign() As String = TechDetails.Split(vbCr)
         Dim MyXpos As Single = 520 - Math.Max(g.MeasureString(Sign(0), pFont).Width, g.MeasureString(Sign(1), pFont).Width)
-        If Not IsNothing(TechSign) Then
-            Signature = Image.FromStream(TechSign)
-            g.DrawImage(Signature, MyXpos, 780 - BMargin, 100, 55)
-        End If
+        If Not IsNothing(TechSign) Then g.DrawImage(Signature, MyXpos, 780 - BMargin, 100, 55)
         T(Sign(0), pFont, MyXpos, 835 - BMargin)
         T(Sign(1), pFont, MyXpos - 10, 845 - BMargin)
         If LastPage Then
