@@ -416,10 +416,10 @@ INSERT INTO DefaultValues (Test, Value, Section, `Default`) VALUES
   ('Urine Sugar', 'Nil', 'URINE ANALYSIS', 'yes'), ('Urine Sugar', 'Trace', 'URINE ANALYSIS', 'no');
 
 INSERT INTO Doctors (Name, Address, Phone, Email) VALUES
-  ('Dr. Anil Kumar', 'City Clinic, Kochi', '0484 200 201', 'anil@clinic.example'),
-  ('Dr. Meera Nair', 'General Hospital, Kochi', '0484 200 202', '');
+  ('Anil Kumar', 'City Clinic, Kochi', '0484 200 201', 'anil@clinic.example'),
+  ('Meera Nair', 'General Hospital, Kochi', '0484 200 202', '');
 
 INSERT INTO Location (Location) VALUES ('Kochi'), ('Aluva'), ('Ernakulam');
 
 INSERT INTO cDoctors (Name, Degree, Dept, RegNo, CTime, CDays, CFees, CRoom, FCDays, Status) VALUES
-  ('Dr. Anil Kumar', 'MBBS, MD', 'General Medicine', 'TCMC 12345', '10 AM - 1 PM', 'Mon-Sat', 300.00, '2', 7, '1');
+  ('Anil Kumar', 'MBBS, MD', 'General Medicine', 'TCMC 12345', '10 AM - 1 PM', 'Mon-Sat', 300.00, '2', 7, '1');

@@ -90,6 +90,8 @@ Partial Public Class FrmBill
             lblLoc.Text = ""
             lblMail.Text = ""
         End If
+        ' The same patient again is read again too, so details saved since then are shown.
+        If LblCustId.Text = CustId Then loadNewCustomerData(CustId)
         LblCustId.Text = CustId
         updateTotal()
         newBill = False
@@ -410,5 +412,54 @@ Partial Public Class FrmBill
         If IsNumeric(TxtBalance.Text) Then
             TxtBalance.Text = FormatNumber(CDbl(TxtBalance.Text), 2)
         End If
+    End Sub
+
+    Private Sub DgwTests_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DgwTests.KeyUp
+        ' Escape may not reach KeyDown when the grid treats it as a dialog key.
+        If e.KeyCode = Keys.Escape Then
+            DgwTests.Visible = False
+            TxtTests.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sends the loaded bill's label to the barcode printer as raw ZPL: the patient's name over the
+    ''' bill number as a Code 128 barcode.
+    ''' </summary>
+    Private Sub BtnBarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBarcode.Click
+        If ActBillNumber = "" Then Exit Sub
+        RawPrinter.SendToPrinter("Barcode " & ActBillNumber, "^XA^FO20,10^A0N,24,24^FD" & LblName.Text & "^FS^FO20,40^BCN,60,Y,N,N^FD" & ActBillNumber & "^FS^XZ", mdiform.BcodePrinter)
+    End Sub
+
+    Private Sub ChkCbc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkCbc.CheckedChanged
+
+    End Sub
+
+    Private Sub DGW1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGW1.CellContentClick
+
+    End Sub
+
+    Private Sub DGW1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGW1.KeyUp
+
+    End Sub
+
+    Private Sub DgwTests_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgwTests.CellContentClick
+
+    End Sub
+
+    Private Sub Label6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label6.Click
+
+    End Sub
+
+    Private Sub TxtTests_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtTests.TextChanged
+
+    End Sub
+
+    Private Sub TxtTotal_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTotal.GotFocus
+
+    End Sub
+
+    Private Sub TxtTotal_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtTotal.TextChanged
+
     End Sub
 End Class

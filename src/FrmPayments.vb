@@ -199,13 +199,13 @@ Public Class FrmPayments
         Dim fdate As String
         ' The range starts at 31 March before the current April-to-March year. In February of year
         ' Y it starts at (Y-1)-03-31, and in June of year Y at Y-03-31. fdate, the date on the
-        ' opening-balance row, uses year Y-1 in both branches.
+        ' opening-balance row, is the range's own start.
         If Now.Month < 4 Then
             till_Date = Now.Year - 1 & "-03-31"
             fdate = Now.Year - 1 & "-Mar-31"
         Else
             till_Date = Now.Year & "-03-31"
-            fdate = Now.Year - 1 & "-Mar-31"
+            fdate = Now.Year & "-Mar-31"
         End If
         DataGridView1.Rows.Clear()
         Try
@@ -308,6 +308,8 @@ Public Class FrmPayments
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(2).Style.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(3).Style.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).Cells(4).Style.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
+            ' Tall enough for its 12 pt font: Mono draws no text in a row too low for it.
+            DataGridView1.Rows(DataGridView1.Rows.Count - 1).Height = 30
             DataGridView1.Rows(DataGridView1.Rows.Count - 1).DefaultCellStyle.BackColor = Color.DimGray
             cn.Close()
         Catch myerror As MySqlException

@@ -9,8 +9,13 @@ Public Class FrmSettings
     Dim DT As New DataTable
     Dim dataChanged As Boolean = False
 
-    Private Sub FrmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub New()
+        InitializeComponent()
+        ' A child of the main window before its window is made, as every other child window.
         MdiParent = mdiform
+    End Sub
+
+    Private Sub FrmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         DT.Clear()

@@ -60,7 +60,7 @@ Partial Public Class FrmStatements
                     If chkDetailed.Checked = False Then
                         ' Balance per bill is Amount - Discount - Received, e.g. 1000 - 100 - 500
                         ' = 400.
-                        raw = {Format(read("Date"), "dd-MMM-yyyy"), read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
+                        raw = {Format(read("Date"), "dd-MMM-yyyy"), "", "", "", read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
                     Else
                         raw = {Format(read("Date"), "dd-MMM-yyyy"), read("BillNo"), read("Name"), read("Doctor"), read("Amount"), read("Discount"), read("Received"), read("Amount") - read("Discount") - read("Received")}
                     End If

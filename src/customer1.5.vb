@@ -289,7 +289,8 @@ Partial Public Class customer1
                             Exit For
                         End If
                     Next
-                    PrintDocument1.DefaultPageSettings.Landscape = False
+                    ' The bill page is drawn 770 wide and 550 high: A5 turned on its side.
+                    PrintDocument1.DefaultPageSettings.Landscape = True
                     PrintDocument1.Print()
                 Else
                     PrintSmall()

@@ -82,8 +82,9 @@ Partial Public Class customer1
         cbodr.AutoCompleteCustomSource = mdiform.AutoDr
         cusAdd.AutoCompleteCustomSource = mdiform.AutoLoc
         DgwTests.Visible = False
-        ' The test search box floats over the bill grid, which is made after it.
+        ' The test search box and its match list float over the bill grid, which is made after them.
         TxtTests.BringToFront()
+        DgwTests.BringToFront()
 
         If mdiform.AutoPrint = "yes" Then
             ChkPrint.Checked = True

@@ -200,7 +200,7 @@ Partial Public Class mdiform
         If Not Reminder = 0 Then
             If LicExpired = 0 Then
                 If DateDiff(DateInterval.Day, Date.Parse(Now), Date.Parse(Validity)) < 0 Then
-                    If CBCSecurity.ToLower = "no" Then ResetLicenseDate(15) Else LicPanel.Visible = True : SetExpiry()
+                    If CBCSecurity.ToLower = "no" Then ResetLicenseDate(15) Else LicPanel.Visible = True : BtnGo.Enabled = False : SetExpiry()
                 ElseIf DateDiff(DateInterval.Day, Date.Parse(Now), Date.Parse(Validity)) < Reminder Then
                     dlgLicense.lblLic.Text = DateDiff(DateInterval.Day, Date.Parse(Now), Date.Parse(Validity))
                     dlgLicense.lblNotice.Text = "Your Software Validity Ends in " & vbNewLine & DateDiff(DateInterval.Day, Date.Parse(Now), Date.Parse(Validity)) & " Days" & vbNewLine & "Please renew before :  " & Validity

@@ -219,6 +219,8 @@ Partial Public Class tech
         CBCPrinted = False
         HasCBC = False
         PageSE.Clear()
+        ' The preview leaves its own controller on the document (under Mono): print through the standard one.
+        PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
         ' When checked, the user picks a printer in the dialog. Otherwise PrintDocument1 prints to
         ' its current printer without asking.
         If chkPrinter.Checked Then
@@ -231,6 +233,7 @@ Partial Public Class tech
         Else
             PrintDocument1.Print()
         End If
+        PrintPreviewControl1.InvalidatePreview()
 
 
     End Sub
@@ -322,6 +325,7 @@ Partial Public Class tech
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         PrintSingle = True
+        PrintDocument1.PrintController = New System.Drawing.Printing.StandardPrintController()
         If chkPrinter.Checked Then
             PrintDialog1.Document = PrintDocument1
 
@@ -332,6 +336,9 @@ Partial Public Class tech
         Else
             PrintDocument1.Print()
         End If
+        ' The preview is drawn again, all of its pages.
+        PrintSingle = False
+        PrintPreviewControl1.InvalidatePreview()
         ' The preview returns to the page that PrintPage was tracking before printing.
         PrintPreviewControl1.StartPage = PrintPage - 1
     End Sub

@@ -140,6 +140,26 @@ Public Module Harness
         End Using
     End Function
 
+    Private ReadOnly PdfFolder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+
+    ' Waits for the PDF printer to write a file, after since, whose text holds all of texts; returns its text.
+    Public Function Printed(ByVal since As Date, ByVal ParamArray texts() As String) As String
+        Dim stopAt As Date = Now.AddSeconds(30)
+        Do
+            If IO.Directory.Exists(PdfFolder) Then
+                For Each p As String In IO.Directory.GetFiles(PdfFolder, "*.pdf")
+                    If IO.File.GetLastWriteTime(p) < since Then Continue For
+                    Dim run As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & p & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+                    Dim text As String = run.StandardOutput.ReadToEnd()
+                    run.WaitForExit()
+                    If texts.All(Function(t) text.Contains(t)) Then Return text
+                Next
+            End If
+            Threading.Thread.Sleep(500)
+        Loop Until Now > stopAt
+        Return Nothing
+    End Function
+
     Public Function Table(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
         Using cn As New MySqlConnection(ConnectionString)
             Dim dt As New DataTable()

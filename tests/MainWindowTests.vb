@@ -147,6 +147,27 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub Licence_ValidityPassedOnItsFirstStartCantLogIn()
+        Exec("UPDATE scanning.Client SET `Validity`=@p0, `Expired`=0, `Reminder`=30;", Format(Today.AddDays(-2), "yyyy-MM-dd"))
+        Try
+            Run(Sub()
+                    Dim m As mdiform = jalmeTo.My.MyProject.Forms.mdiform
+                    If m.Visible Then Raise(m, "Timer1_Tick", EventArgs.Empty) : Raise(m, "mdiform_Load", EventArgs.Empty) Else m.Show()
+                    Assert.True(m.LicPanel.Visible)
+                    Assert.False(m.BtnGo.Enabled)
+                    Dim logins As Integer = LogCount("admin", 52)
+                    m.UserName.Text = "admin"
+                    m.Password.Text = "admin"
+                    m.GetType().GetMethod("Password_KeyDown", Flags).Invoke(m, {m.Password, New KeyEventArgs(Keys.Enter)})
+                    Assert.Equal(logins, LogCount("admin", 52))
+                End Sub)
+            Assert.Equal("1", CStr(Scalar("SELECT Expired FROM scanning.Client;")))
+        Finally
+            License()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Licence_NearItsEndTellsTheDaysLeft()
         Dim days As String = ""
         OnModal = Sub(f)
@@ -315,6 +336,33 @@ Public Class MainWindowTests
             OnModal = Nothing
             Exec("UPDATE scanning.Client SET `Features`='1';")
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ApplicationSettings_SavedClosedAndOpenedAgainKeepTheValue()
+        License()
+        Dim value As String = "sms" & Now.Ticks
+        Run(Sub()
+                Dim m As mdiform = Main()
+                m.Settings.PerformClick()
+                Dim f As FrmSettings = jalmeTo.My.MyProject.Forms.FrmSettings
+                Dim row As DataGridViewRow = f.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Item").Value) = "PDFSMSFolder")
+                f.DGW1.CurrentCell = row.Cells("Value")
+                f.DGW1.CurrentCell.Value = value
+                ClearMessages()
+                f.BtnSave.PerformClick()
+                Assert.Equal("Data saved Successfully", LastMessage())
+                f.BtnClose.PerformClick()
+            End Sub)
+        Pump()
+        Run(Sub()
+                jalmeTo.My.MyProject.Forms.mdiform.Settings.PerformClick()
+                Dim f As FrmSettings = jalmeTo.My.MyProject.Forms.FrmSettings
+                Assert.Contains(f.DGW1.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Value").Value) = value)
+            End Sub)
+        Pump()
+        Assert.Equal({"Data saved Successfully"}, Messages)
+        Assert.Equal(value, Scalar("SELECT Value FROM scanning.Settings WHERE Item='PDFSMSFolder';"))
     End Sub
 
     <Fact>

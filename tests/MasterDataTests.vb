@@ -239,10 +239,10 @@ Public Class MasterDataTests
         Dim f = Open(Of FrmDrList)("Doctors")
         Assert.False(Run(Function() f.DGW1.Columns(5).Visible))
         Run(Sub()
-                f.TxtSearch.Text = "Dr. M"
+                f.TxtSearch.Text = "Meera"
                 f.BtnSearch.PerformClick()
             End Sub)
-        Assert.Equal({"Dr. Meera Nair"}, Run(Function() Column(f.DGW1, 1)))
+        Assert.Equal({"Meera Nair"}, Run(Function() Column(f.DGW1, 1)))
         Run(Sub() f.TxtSearch.Text = "")
         Answers("MD Dr. Ravi Menon")
         Run(Sub() f.BtnAdd.PerformClick())
@@ -259,7 +259,7 @@ Public Class MasterDataTests
                 f.BtnDelete.PerformClick()
             End Sub)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM scanning.Doctors WHERE Name='MD Dr. Ravi Menon';"))
-        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM scanning.Doctors WHERE Name IN ('Dr. Anil Kumar','Dr. Meera Nair');"))
+        Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM scanning.Doctors WHERE Name IN ('Anil Kumar','Meera Nair');"))
         Close(f)
     End Sub
 

@@ -194,7 +194,7 @@ Public Class OldBillTests
     End Sub
 
     <Fact>
-    Public Sub EditCustomer_OpensThePatientInPatientEntry()
+    Public Sub EditCustomer_OpensThePatient_AndTheBillLoadedAgainShowsTheSavedDetails()
         License()
         Dim bill As String = NewBill("OLD BILL PATIENT")
         Run(Sub()
@@ -204,6 +204,12 @@ Public Class OldBillTests
                 Assert.Equal("OLD BILL PATIENT", c.CusName.Text)
                 Assert.True(c.female.Checked)
                 Assert.Equal("&Edit Customer", c.BtnSave.Text)
+                c.BtnSave.PerformClick()
+                c.CusMob.Text = "9811112222" : c.cusAdd.Text = "Aluva"
+                c.BtnSave.PerformClick()
+                Assert.Equal("&Edit Customer", c.BtnSave.Text)
+                Key(f, "TxtBill_KeyDown", Keys.Enter)
+                Assert.Equal({"9811112222", "Aluva"}, {f.LblPhone.Text, f.lblLoc.Text})
             End Sub)
     End Sub
 

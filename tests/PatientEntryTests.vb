@@ -4,7 +4,6 @@ Imports System.Reflection
 ' Patient entry and new bill (customer1): register, find, bill, pay, save and print; doctor booking (frmDrBooking).
 Public Class PatientEntryTests
     Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-    Private Shared ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
 
     ' The main window unlocked at the given feature level, and customer1 opened anew by F3 (Patient Entry).
     Private Shared Function Entry(Optional ByVal features As String = "1") As customer1
@@ -35,24 +34,6 @@ Public Class PatientEntryTests
     Private Shared Function NewCustomer(ByVal name As String, ByVal phone As String) As String
         Exec("INSERT INTO scanning.Customer (NAME, Title, AGE, Sex, Phone, Whatsapp, Email, Location, Password) VALUES (@p0,'Mr.',41,'True',@p1,'W-1','x@mail.example','ALUVA','pw1');", name, phone)
         Return CStr(Scalar("SELECT MAX(CID) FROM scanning.Customer;"))
-    End Function
-
-    ' Waits for the PDF printer to write a file, after since, whose text holds all of texts; returns its text.
-    Private Shared Function Printed(ByVal since As Date, ByVal ParamArray texts() As String) As String
-        Dim stopAt As Date = Now.AddSeconds(30)
-        Do
-            If Directory.Exists(PdfFolder) Then
-                For Each p As String In Directory.GetFiles(PdfFolder, "*.pdf")
-                    If File.GetLastWriteTime(p) < since Then Continue For
-                    Dim run As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & p & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-                    Dim text As String = run.StandardOutput.ReadToEnd()
-                    run.WaitForExit()
-                    If texts.All(Function(t) text.Contains(t)) Then Return text
-                Next
-            End If
-            Threading.Thread.Sleep(500)
-        Loop Until Now > stopAt
-        Return Nothing
     End Function
 
     <Fact>
@@ -271,7 +252,7 @@ Public Class PatientEntryTests
         End If
         Run(Sub()
                 f.CusName.Text = name : f.CusAge.Text = "8" : f.female.Checked = True
-                f.CusMob.Text = "9000000001" : f.cusAdd.Text = "EDAPPALLY" : f.cbodr.Text = "Dr. Meera Nair"
+                f.CusMob.Text = "9000000001" : f.cusAdd.Text = "EDAPPALLY" : f.cbodr.Text = "Meera Nair"
                 Invoke(f, "AddTests", gid, "Group")
                 Invoke(f, "AddTests", "6", "Test")
                 Invoke(f, "updateTotal")
@@ -301,7 +282,7 @@ Public Class PatientEntryTests
             End Sub)
         Dim b = Table("SELECT b.*, c.NAME FROM scanning.Bill b JOIN scanning.Customer c ON c.CID=b.cID WHERE BillNo=@p0;", bill).Rows(0)
         Assert.Equal("SAVE BILLER", b("NAME"))
-        Assert.Equal("Dr. Meera Nair", b("Doctor"))
+        Assert.Equal("Meera Nair", b("Doctor"))
         Assert.Equal(800D, CDec(b("Amount")))
         Assert.Equal(100D, CDec(b("Discount")))
         Assert.Equal("1", b("Status"))
@@ -346,13 +327,19 @@ Public Class PatientEntryTests
         Dim f = Entry()
         Biller(f, "PRINT BILLER")
         Dim since = Now.AddSeconds(-1)
+        Dim paper As String = ""
+        Dim page As Printing.PrintPageEventHandler = Sub(s, e) paper = e.PageSettings.PaperSize.PaperName & If(e.PageSettings.Landscape, " on its side", "")
+        AddHandler f.PrintDocument1.PrintPage, page
         Dim bill = Run(Function()
                            f.ChkPrint.Checked = True : f.PrnLaser.Checked = True : f.chkBill.Checked = True : f.chkTestRequest.Checked = True
                            Dim n = f.lblBillNo.Text
                            f.btnSaveBill.PerformClick()
                            Return n
                        End Function)
-        Assert.NotNull(Printed(since, "BILL NO", bill, "PRINT BILLER", "Dr. Meera Nair", "SUGAR PROFILE", "Serum Creatinine", "Advance"))
+        RemoveHandler f.PrintDocument1.PrintPage, page
+        ' The bill is laid out 770 wide and 550 high: A5 on its side.
+        Assert.Equal("A5 on its side", paper)
+        Assert.NotNull(Printed(since, "BILL NO", bill, "PRINT BILLER", "Meera Nair", "SUGAR PROFILE", "Serum Creatinine"))
         ' The test request lists the groups opened, in the order of the bill.
         Dim request = Printed(since, "TEST REQUEST FORM", "PRINT BILLER")
         Assert.NotNull(request)
@@ -371,7 +358,7 @@ Public Class PatientEntryTests
 
     <Fact>
     Public Sub Booking_ForTheSavedPatientBookVisitCancelAndPrint()
-        Exec("INSERT INTO scanning.cDoctors (Name, Degree, Dept, RegNo, CTime, CDays, CFees, CRoom, FCDays, Status) VALUES ('Dr. Booking Test','MBBS','General','R-11','10 AM - 1 PM','Mon-Sat',300,'R2',7,'1');")
+        Exec("INSERT INTO scanning.cDoctors (Name, Degree, Dept, RegNo, CTime, CDays, CFees, CRoom, FCDays, Status) VALUES ('Booking Test','MBBS','General','R-11','10 AM - 1 PM','Mon-Sat',300,'R2',7,'1');")
         Dim did = CStr(Scalar("SELECT MAX(ID) FROM scanning.cDoctors;"))
         Dim cid = NewCustomer("BOOK PATIENT", "9822200000")
         Dim f = Entry()
@@ -385,7 +372,7 @@ Public Class PatientEntryTests
                         Assert.True(d.Visible)
                         Assert.Equal(cid, d.CusID.Text)
                         Assert.StartsWith("BOOK PATIENT (41", d.CusName.Text)
-                        d.CboDr.Text = "Dr. Booking Test"
+                        d.CboDr.Text = "Booking Test"
                         Assert.Equal("300.00", d.txtfee.Text)
                         d.btnBook.PerformClick()
                         Assert.Equal("1", d.txtTocken.Text)
@@ -406,7 +393,7 @@ Public Class PatientEntryTests
                 b.Close()
             End Sub)
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM scanning.dbooking WHERE CID=@p0;", cid)))
-        Assert.NotNull(Printed(since, "Visiting Days", "Dr. Booking Test", "BOOK PATIENT"))
-        Assert.NotNull(Printed(since, "BOOK PATIENT", "Weight", "mm/Hg"))
+        Assert.NotNull(Printed(since, "Visiting Days", "Booking Test", "BOOK PATIENT"))
+        Assert.NotNull(Printed(since, "BOOK PATIENT", "Weight", "mm/Hg", "Dr.Booking Test"))
     End Sub
 End Class

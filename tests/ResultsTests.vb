@@ -54,7 +54,7 @@ Public Class ResultsTests
     ' "", with its tests, each "TestID|TestName|Section|Unit|Range|Value"; returns the bill number.
     Private Shared Function NewBill(ByVal name As String, ByVal status As String, ByVal ParamArray tests() As String) As String
         If name <> "" Then Exec("INSERT INTO scanning.Customer (Title, NAME, Sex, AGE, Phone, Email) VALUES ('Mr.', @p0, 'True', 40, '9000000001', 'patient@example.test');", name)
-        Exec("INSERT INTO scanning.Bill (cID, Doctor, Amount, Status) VALUES ((SELECT MAX(CID) FROM scanning.Customer), 'Dr. Anil Kumar', 500, @p0);", status)
+        Exec("INSERT INTO scanning.Bill (cID, Doctor, Amount, Status) VALUES ((SELECT MAX(CID) FROM scanning.Customer), 'Anil Kumar', 500, @p0);", status)
         Dim bill As String = CStr(Scalar("SELECT MAX(BillNo) FROM scanning.Bill;"))
         For Each t As String In tests
             Dim f() As String = t.Split("|"c)
@@ -81,15 +81,17 @@ Public Class ResultsTests
         Return t.DGW1.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = testName)
     End Function
 
+    ' The pages that print draws of doc.
     Private Shared Function Pages(ByVal doc As PrintDocument, ByVal print As Action) As Integer
-        Dim preview As New PreviewPrintController()
-        doc.PrintController = preview
+        Dim n As Integer
+        Dim count As PrintPageEventHandler = Sub(s, e) n += 1
+        AddHandler doc.PrintPage, count
         Try
             print()
-            Return preview.GetPreviewPageInfo().Length
         Finally
-            doc.PrintController = Nothing
+            RemoveHandler doc.PrintPage, count
         End Try
+        Return n
     End Function
 
     Private Shared Function Png() As Byte()
@@ -222,19 +224,32 @@ Public Class ResultsTests
         Dim bill As String = NewBill("PRINT PATIENT", "2", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|14.0",
             "5|Fasting Blood Sugar|BIOCHEMISTRY|mg/dL|70 - 110|90", "7|Urine Sugar|URINE ANALYSIS||Nil|Nil")
         Exec("UPDATE scanning.Tests SET Flag='NewPage' WHERE BillNo=@p0 AND TestID='5';", bill)
+        Dim t As tech = Nothing
         Try
             Run(Sub()
-                    Dim t As tech = Open(bill)
+                    t = Open(bill)
                     ' Save opens the preview with the print buttons.
                     t.BtnSave.PerformClick()
                     Assert.True(t.Panel1.Visible)
                     Assert.Equal("PDF", t.PrintDocument1.PrinterSettings.PrinterName)
-                    ' Print all: two pages, the flagged test starting the second.
-                    Assert.Equal(2, Pages(t.PrintDocument1, Sub() t.Button3.PerformClick()))
-                    Assert.Equal("Page 1 of 2 Pages", t.lblPages.Text)
-                    ' Print this page: the second page alone.
-                    t.Button5.PerformClick()
-                    Assert.Equal(1, Pages(t.PrintDocument1, Sub() t.Button2.PerformClick()))
+                End Sub)
+            ' The preview is drawn; the report printed from it reaches the printer, and the preview is drawn again.
+            ClearMessages()
+            Run(Sub() t.PrintPreviewControl1.Refresh())
+            Dim since As Date = Now.AddSeconds(-1)
+            ' Print all: two pages, the flagged test starting the second.
+            Assert.Equal(2, Run(Function() Pages(t.PrintDocument1, Sub() t.Button3.PerformClick())))
+            Run(Sub() t.PrintPreviewControl1.Refresh())
+            Assert.Equal("Page 1 of 2 Pages", Run(Function() t.lblPages.Text))
+            Assert.NotNull(Printed(since, "Mr. PRINT PATIENT", "Haemoglobin", "14.0", "g/dL", "13.0 - 17.0"))
+            ' Print this page: the second page alone.
+            since = Now.AddSeconds(-1)
+            Run(Sub() t.Button5.PerformClick())
+            Assert.Equal(1, Run(Function() Pages(t.PrintDocument1, Sub() t.Button2.PerformClick())))
+            Run(Sub() t.PrintPreviewControl1.Refresh())
+            Assert.NotNull(Printed(since, "Mr. PRINT PATIENT", "Fasting Blood Sugar", "90", "mg/dL", "70 - 110"))
+            Assert.Empty(Messages)
+            Run(Sub()
                     Assert.Equal(1, Pages(t.PrintDocument2, Sub() t.PrnEnvelop.PerformClick()))
                     t.BtnApprove.PerformClick()
                 End Sub)

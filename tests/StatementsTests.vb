@@ -340,6 +340,21 @@ Public Class StatementsTests
     End Sub
 
     <Fact>
+    Public Sub LedgerOpensOnItsRangesStart_AndShortCancelledRowsSitUnderTheirHeadings()
+        Dim f = Payments()
+        Dim rows = Run(Function()
+                           f.cboParty.Text = "Acme Labs"
+                           Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).ToList()
+                       End Function)
+        ' The range starts on the 31 March before this April-to-March year; the opening row carries that date.
+        Assert.Equal(Format(New Date(If(Today.Month < 4, Today.Year - 1, Today.Year), 3, 31), "yyyy-MMM-dd"), rows(0))
+        Close(f)
+        Dim s = Statement("CANCELLED BILLS", Day, Day)
+        Assert.Equal({"10-Feb-2020", "", "", "", "300.00", "0.00", "0.00", "300.00"}, Grid(s)(2))
+        Close(s)
+    End Sub
+
+    <Fact>
     Public Sub VoucherIsFoundAndOpened()
         Dim f = Payments()
         SavePayment(f, "300")
