@@ -107,7 +107,7 @@ Partial Public Class tech
                 Me.Bcc1.SaveToFile(Application.UserAppDataPath & "\SampleID.jpg")
             End If
 
-            ' The paging state is reset before the document is attached, so every preview starts
+            ' The paging state is reset and the preview drawn anew, so every preview starts
             ' again from the first test and page.
             StartTest = 0
             TotalPages = 0
@@ -117,6 +117,7 @@ Partial Public Class tech
             HasCBC = False
             PageSE.Clear()
             PrintPreviewControl1.Document = PrintDocument1
+            PrintPreviewControl1.InvalidatePreview()
             Panel1.Left = 0
             Panel1.Top = 0
 

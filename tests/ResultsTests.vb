@@ -260,6 +260,30 @@ Public Class ResultsTests
     End Sub
 
     <Fact>
+    Public Sub ViewReport_ThenAnotherBillsValueSaved_DrawsThePreviewAnew()
+        License()
+        Dim first As String = NewBill("VIEW FIRST", "3", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|13.2", "5|Fasting Blood Sugar|BIOCHEMISTRY|mg/dL|70 - 110|90")
+        Exec("UPDATE scanning.Tests SET Flag='NewPage' WHERE BillNo=@p0 AND TestID='5';", first)
+        Dim second As String = NewBill("VIEW SECOND", "3", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|13.2")
+        Dim t As tech = Run(Function() Open(first))
+        ' The pages the preview draws while view runs and the window is painted after it.
+        Dim drawn As Func(Of Action, Integer) = Function(view) Pages(t.PrintDocument1, Sub()
+                                                                                         Run(view)
+                                                                                         Pump()
+                                                                                         Run(Sub() t.PrintPreviewControl1.Refresh())
+                                                                                     End Sub)
+        Assert.Equal(2, drawn(Sub() t.btnPrint.PerformClick()))
+        ' Save ends in VIEW REPORT: the preview draws the second bill, one page, not the first one's two again.
+        Assert.Equal(1, drawn(Sub()
+                                  t.TxtSid.Text = second
+                                  t.DGW1.Rows(0).Cells(2).Value = "13.4"
+                                  t.BtnSave.PerformClick()
+                              End Sub))
+        Assert.Equal("Page 1 of 1 Pages", Run(Function() t.lblPages.Text))
+        Assert.Equal("13.4", Scalar("SELECT Value FROM scanning.Tests WHERE BillNo=@p0;", second))
+    End Sub
+
+    <Fact>
     Public Sub Pdf_ExportedAndEmailedToPatientAndDoctor_ArrivesWithTheAttachment()
         License()
         Dim bill As String = NewBill("MAIL PATIENT", "6", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|14.0")
