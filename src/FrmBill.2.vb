@@ -160,21 +160,25 @@ Partial Public Class FrmBill
                         MsgBox("Cannot Modify Old Bills")
                     End If
                 ElseIf DgwTests.Visible = True And DgwTests.RowCount = 1 Then
-                    AddTests(DgwTests.Rows(0).Cells(0).Value, DgwTests.Rows(0).Cells(3).Value)
-                    updateTotal()
-                    If mdiform.AutoRecieve.ToLower = "yes" And newBill = True Then ''Auto Recieve
-                        DgPAY.Rows(0).Cells(1).Value = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
-                        updateBalance()
-                    End If
-                    TxtTests.Text = ""
-                    DgwTests.Visible = False
-                    TestChanged = True
-                    ' With no test rows, the search box goes back to its fixed start position.
-                    If DGW1.Rows.Count = 0 Then
-                        TxtTests.Left = 72
-                        TxtTests.Top = 276
+                    If DateDiff(DateInterval.Hour, DateTime.Parse(LblDate.Text), DateTime.Parse(Now)) < Val(mdiform.OldBillEditHours) Then
+                        AddTests(DgwTests.Rows(0).Cells(0).Value, DgwTests.Rows(0).Cells(3).Value)
+                        updateTotal()
+                        If mdiform.AutoRecieve.ToLower = "yes" And newBill = True Then ''Auto Recieve
+                            DgPAY.Rows(0).Cells(1).Value = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+                            updateBalance()
+                        End If
+                        TxtTests.Text = ""
+                        DgwTests.Visible = False
+                        TestChanged = True
+                        ' With no test rows, the search box goes back to its fixed start position.
+                        If DGW1.Rows.Count = 0 Then
+                            TxtTests.Left = 72
+                            TxtTests.Top = 276
+                        Else
+                            ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+                        End If
                     Else
-                        ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+                        MsgBox("Cannot Modify Old Bills")
                     End If
                 Else
                     BtnSave.Focus()

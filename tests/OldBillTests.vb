@@ -120,6 +120,14 @@ Public Class OldBillTests
                 Key(f, "DGW1_KeyDown", Keys.Delete)
                 Assert.Equal("Cannot Modify Old Bills", LastMessage())
                 Assert.Equal(2, f.DGW1.Rows.Count)
+                ' The single match taken with Enter, no cell picked, is refused too.
+                f.TxtTests.Text = "Serum Creat"
+                Key(f, "TxtTests_KeyUp", Keys.T)
+                f.DgwTests.ClearSelection()
+                ClearMessages()
+                Key(f, "TxtTests_KeyDown", Keys.Enter)
+                Assert.Equal("Cannot Modify Old Bills", LastMessage())
+                Assert.Equal(2, f.DGW1.Rows.Count)
                 f.TxtBill.Text = approved
                 f.TxtTests.Text = "Urine"
                 Key(f, "TxtTests_KeyUp", Keys.E)
