@@ -67,7 +67,7 @@ Partial Public Class FrmBill
 
 
             Else
-                step1 = 25
+                step1 = 15
 
             End If
             ' k counts rows on the current page only.
@@ -85,7 +85,7 @@ Partial Public Class FrmBill
                 ' HasMorePages is set. PrintPage then runs again and resumes there. With 20 rows
                 ' starting at 0, page one prints rows 0–15 and page two prints rows 16–19. The
                 ' header and totals are drawn on every page.
-                If k >= 16 Then
+                If k >= 16 AndAlso i < DGW1.RowCount - 1 Then
                     k = 0
                     StartTest = i + 1
                     e.HasMorePages = True
@@ -100,7 +100,7 @@ Partial Public Class FrmBill
             e.Graphics.DrawString("Total", bFont, Brushes.Black, 510, Y)
             e.Graphics.DrawString(":", bFont, Brushes.Black, 590, Y)
 
-            e.Graphics.DrawString(TxtTotal.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtTotal.Text, pFont).Width, Y)
+            e.Graphics.DrawString(TxtTotal.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtTotal.Text, bFont).Width, Y)
 
             ' Val gives 0 for empty or non-numeric text, so such a discount takes the Else branch.
             ' With a discount, Advance and Balance move to a left column beside a divider at
@@ -108,32 +108,32 @@ Partial Public Class FrmBill
             If Val(TxtDiscount.Text) > 0 Then
                 e.Graphics.DrawString("Discount", bFont, Brushes.Black, 510, Y + 25)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 590, Y + 25)
-                e.Graphics.DrawString(TxtDiscount.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtDiscount.Text, pFont).Width, Y + 25)
+                e.Graphics.DrawString(TxtDiscount.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtDiscount.Text, bFont).Width, Y + 25)
 
                 e.Graphics.DrawString("G.Total", bFont, Brushes.Black, 510, Y + 50)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 590, Y + 50)
-                e.Graphics.DrawString(Gtotal.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(Gtotal.Text, pFont).Width, Y + 50)
+                e.Graphics.DrawString(Gtotal.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(Gtotal.Text, bFont).Width, Y + 50)
 
                 e.Graphics.DrawString("Advance", bFont, Brushes.Black, 150, Y + 25)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 230, Y + 25)
-                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 360 - e.Graphics.MeasureString(txtAdv.Text, pFont).Width, Y + 25)
+                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 360 - e.Graphics.MeasureString(txtAdv.Text, bFont).Width, Y + 25)
 
 
                 e.Graphics.DrawString("Balance", bFont, Brushes.Black, 150, Y + 50)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 230, Y + 50)
-                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 360 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, Y + 50)
+                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 360 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, Y + 50)
 
                 e.Graphics.DrawLine(Pens.Black, 400, 440, 400, 530)
 
             Else
                 e.Graphics.DrawString("Advance", bFont, Brushes.Black, 510, Y + 25)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 590, Y + 25)
-                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(txtAdv.Text, pFont).Width, Y + 25)
+                e.Graphics.DrawString(txtAdv.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(txtAdv.Text, bFont).Width, Y + 25)
 
 
                 e.Graphics.DrawString("Balance", bFont, Brushes.Black, 510, Y + 50)
                 e.Graphics.DrawString(":", bFont, Brushes.Black, 590, Y + 50)
-                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, Y + 50)
+                e.Graphics.DrawString(TxtBalance.Text, bFont, Brushes.Black, 720 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, Y + 50)
 
             End If
 
