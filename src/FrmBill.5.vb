@@ -112,22 +112,42 @@ Partial Public Class FrmBill
 
             'Setup the ducument
             DocInfo.DocumentName = printerJobName
-            DocInfo.DataType = Nothing
+            DocInfo.DataType = "RAW"
             ' With no output file, the job goes to the named printer.
             DocInfo.OutputFile = Nothing
 
             ' Each Start call is closed by its matching End call in reverse order before the
             ' handle is closed.
-            OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0)
-            ' Level 1 tells the spooler to read DocInfo as the three-string DOCINFO layout
-            ' declared above.
-            StartDocPrinter(hPrinter, 1, DocInfo)
-            StartPagePrinter(hPrinter)
-            WritePrinter(hPrinter, rawStringToSendToThePrinter, rawStringToSendToThePrinter.Length, dwBytesWritten)
-            EndPagePrinter(hPrinter)
-            EndDocPrinter(hPrinter)
-            ClosePrinter(hPrinter)
+            If Not Succeeded(OpenPrinter(printerNameAsDescribedByPrintManager, hPrinter, 0)) Then
+                Throw New System.IO.IOException("Could not open printer " & printerNameAsDescribedByPrintManager & ".")
+            End If
+            Try
+                ' Level 1 tells the spooler to read DocInfo as the three-string DOCINFO layout
+                ' declared above.
+                If Not Succeeded(StartDocPrinter(hPrinter, 1, DocInfo)) Then
+                    Throw New System.IO.IOException("Could not start the print job on " & printerNameAsDescribedByPrintManager & ".")
+                End If
+                Try
+                    If Not Succeeded(StartPagePrinter(hPrinter)) Then
+                        Throw New System.IO.IOException("Could not start a page on " & printerNameAsDescribedByPrintManager & ".")
+                    End If
+                    Dim written As Boolean = Succeeded(WritePrinter(hPrinter, rawStringToSendToThePrinter, rawStringToSendToThePrinter.Length, dwBytesWritten))
+                    EndPagePrinter(hPrinter)
+                    If Not written Then
+                        Throw New System.IO.IOException("Could not write to printer " & printerNameAsDescribedByPrintManager & ".")
+                    End If
+                Finally
+                    EndDocPrinter(hPrinter)
+                End Try
+            Finally
+                ClosePrinter(hPrinter)
+            End Try
         End Sub
+
+        ' The spooler returns a 32-bit BOOL; only the low 32 bits of the result are meaningful.
+        Private Shared Function Succeeded(ByVal result As Int64) As Boolean
+            Return (result And &HFFFFFFFFL) <> 0
+        End Function
     End Class
 
 #End Region

@@ -428,7 +428,11 @@ Partial Public Class FrmBill
     ''' </summary>
     Private Sub BtnBarcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnBarcode.Click
         If ActBillNumber = "" Then Exit Sub
-        RawPrinter.SendToPrinter("Barcode " & ActBillNumber, "^XA^FO20,10^A0N,24,24^FD" & LblName.Text & "^FS^FO20,40^BCN,60,Y,N,N^FD" & ActBillNumber & "^FS^XZ", mdiform.BcodePrinter)
+        Try
+            RawPrinter.SendToPrinter("Barcode " & ActBillNumber, "^XA^FO20,10^A0N,24,24^FD" & LblName.Text & "^FS^FO20,40^BCN,60,Y,N,N^FD" & ActBillNumber & "^FS^XZ", mdiform.BcodePrinter)
+        Catch ex As System.IO.IOException
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+        End Try
     End Sub
 
     Private Sub ChkCbc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkCbc.CheckedChanged
