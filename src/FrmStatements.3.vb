@@ -308,13 +308,13 @@ Partial Public Class FrmStatements
                 ' so the date filter below drops them.
                 Query += " Left Join (Select `BillNo`, Date(`Date`) as `Date` from `scanning`.`Bill` where `status` <>'-1') b Using (`BillNo`) "
                 Query += " where date(`Date`) between date(@FromDate) and date(@ToDate) " _
-                 & " Group By `Testname`  order by `tCount`  Desc;"
+                 & " Group By a.`TestName`, a.`Rate`  order by `tCount`  Desc;"
             Else
                 Query = "SELECT  a.`TestName`, a.`Rate`,  Count(a.`TestName`) as `tCount` "
                 Query += " From (Select `BillNo`, `TestName`, `Rate` from `scanning`.`Tests`) a "
                 Query += " Left Join (Select `BillNo`, Date(`Date`) as `Date` from `scanning`.`Bill` where `status` <>'-1') b Using (`BillNo`) "
                 Query += " where date(`Date`) between date(@FromDate) and date(@ToDate) " _
-                 & " Group By `Testname`  order by `tCount`  Desc;"
+                 & " Group By a.`TestName`, a.`Rate`  order by `tCount`  Desc;"
             End If
 
             cmd = New MySqlCommand(Query, cn)

@@ -195,6 +195,13 @@ Public Class StatementsTests
                    End Function)
         Assert.Equal(4, rows.Count)
         Assert.Equal({"ESR", "0.00", "1", "0.00"}, rows(3).Skip(2).Take(4).ToArray())
+        ' A test billed at two rates is counted at each of them.
+        Exec("INSERT INTO scanning.Tests (BillNo, TestName, Rate) VALUES (900002,'CBC',250);")
+        rows = Run(Function()
+                       f.cboType.Text = "TESTS BILLED"
+                       Return Grid(f)
+                   End Function)
+        Assert.Equal({"CBC|300.00|2|600.00", "CBC|250.00|1|250.00"}, rows.Skip(2).Select(Function(r) String.Join("|", r.Skip(2).Take(4))).OrderByDescending(Function(r) r).ToArray())
         Close(f)
     End Sub
 
