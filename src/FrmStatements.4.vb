@@ -102,7 +102,7 @@ Partial Public Class FrmStatements
                     ElseIf vCnt = 3 Then
                         If cboType.Text = "TESTS PROCESSED" Then
                             xPos = 450
-                            xGraph.DrawString(DataGridView1.Rows(x).Cells(vCnt).Value, xFont, Brushes.Black, xPos - xGraph.MeasureString(FormatNumber(Val(DataGridView1.Rows(x).Cells(vCnt).Value), 2), xFont).Width, yPos)
+                            If DataGridView1.Rows(x).Cells(vCnt).Value <> Nothing Then xGraph.DrawString(DataGridView1.Rows(x).Cells(vCnt).Value, xFont, Brushes.Black, xPos - xGraph.MeasureString(DataGridView1.Rows(x).Cells(vCnt).Value, xFont).Width, yPos)
                         Else
                             xPos = 300
                             If DataGridView1.Rows(x).Cells(vCnt).Value <> Nothing Then xGraph.DrawString(DataGridView1.Rows(x).Cells(vCnt).Value, xFont, Brushes.Black, xPos, yPos)
