@@ -35,20 +35,20 @@ Partial Public Class FrmStatements
             ' Rows shaded DimGray or AliceBlue in the grid print bold on a filled band. Any other
             ' shade, Beige included, prints as a plain outlined row.
             If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.DimGray Then
-                pFont = New Font(FontName, FontSize, FontStyle.Bold)
+                SetRowFont(FontStyle.Bold)
                 r = New Rectangle(20, CInt(yPos - 2), 740, 18)
                 e.Graphics.FillRectangle(Brushes.DimGray, r)
                 e.Graphics.DrawRectangle(Pens.Black, 20, yPos - 2, 740, 18)
 
 
             ElseIf DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.AliceBlue Then
-                pFont = New Font(FontName, FontSize, FontStyle.Bold)
+                SetRowFont(FontStyle.Bold)
                 r = New Rectangle(20, CInt(yPos - 2), 740, 18)
                 e.Graphics.FillRectangle(Brushes.AliceBlue, r)
                 e.Graphics.DrawRectangle(Pens.Black, 20, yPos - 2, 740, 18)
 
             Else
-                pFont = New Font(FontName, FontSize)
+                SetRowFont(FontStyle.Regular)
                 e.Graphics.DrawRectangle(Pens.Black, 20, yPos - 2, 740, 18)
             End If
 
@@ -151,6 +151,12 @@ Partial Public Class FrmStatements
         Next
     End Sub
 
+    Private Sub SetRowFont(ByVal style As FontStyle)
+        If pFont IsNot Nothing AndAlso pFont.Style = style AndAlso pFont.Name = FontName AndAlso pFont.Size = FontSize Then Return
+        If pFont IsNot Nothing Then pFont.Dispose()
+        pFont = New Font(FontName, FontSize, style)
+    End Sub
+
     Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
@@ -168,7 +174,7 @@ Partial Public Class FrmStatements
     End Sub
     Private Sub btnXL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXL.Click
 
-        Dim epk = New ExcelPackage
+        Using epk As New ExcelPackage
         epk.Workbook.Properties.Author = "Northwind Tech"
         epk.Workbook.Properties.Title = "EXPORTED Numbers"
         epk.Workbook.Properties.Subject = "NORTHWIND TECH"
@@ -287,6 +293,7 @@ Partial Public Class FrmStatements
                 MsgBox("No File Name Selected", MsgBoxStyle.OkOnly)
             End If
         End If
+        End Using
 
     End Sub
     Private Sub btnOpBalance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpBalance.Click
@@ -310,10 +317,14 @@ Partial Public Class FrmStatements
                 amount = TxtOpBalance.Text
             Else
                 Query = "INSERT INTO  `" & mdiform.ClientID & "`.`opbalance`(`Date`,`Amount`)VALUES(@Date,@Amount)"
-                ' Convert.ToDecimal throws FormatException on non-numeric text, and the
-                ' MySqlException handler below does not catch it. Str adds a leading space for
-                ' positive values, so 12.5 becomes " 12.5".
-                amount = Str(Convert.ToDecimal(TxtOpBalance.Text))
+                ' Non-numeric text is rejected before saving and the box stays editable. Str adds
+                ' a leading space for positive values, so 12.5 becomes " 12.5".
+                Dim opAmount As Decimal
+                If Not Decimal.TryParse(TxtOpBalance.Text, opAmount) Then
+                    MsgBox("Enter a valid Opening Balance", MsgBoxStyle.Information)
+                    Return
+                End If
+                amount = Str(opAmount)
             End If
 
 
