@@ -28,9 +28,9 @@ Partial Public Class FrmStatements
         Try
             cn.Open()
             Query = "SELECT date(`Date`) as `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-            ' Received is the first receipt with the same bill number on the same day, or 0 when
-            ' there is none. `Recieved` must keep the database column's spelling.
-            Query += " IFNULL((Select `Recieved` from scanning.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+            ' Received is the sum of the receipts with the same bill number on the same day, or 0
+            ' when there is none. `Recieved` must keep the database column's spelling.
+            Query += " IFNULL((Select sum(`Recieved`) from scanning.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
             ' Only the date part is compared, and BETWEEN includes both ends, so bills from the
             ' whole of the To day are listed.
             Query += " FROM scanning.bill where date(`Date`) between date(@fromDate) and date(@toDate) and `status` ='-1';"
@@ -213,11 +213,11 @@ Partial Public Class FrmStatements
             cn.Open()
             If Not chkDetailed.Checked Then
                 Query = "SELECT `Doctor`, count(`BillNo`) as `Bills`, sum(`Amount`) as `Amount`, sum(`Discount`) as `Discount`, "
-                Query += " sum(IFNULL((Select `Recieved` + IFNULL(`Card`,0) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) as `Received` "
+                Query += " sum(IFNULL((Select sum(`Recieved` + IFNULL(`Card`,0)) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) as `Received` "
                 Query += " FROM `" + mdiform.ClientID + "`.`bill` where date(`Date`) between date(@fromDate) and date(@toDate) and `status` <>'-1' group by `Doctor` order by `Doctor`;"
             Else
                 Query = "SELECT date(`Date`) as `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query += " IFNULL((Select `Recieved` + IFNULL(`Card`,0) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received` "
+                Query += " IFNULL((Select sum(`Recieved` + IFNULL(`Card`,0)) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received` "
                 Query += " FROM `" + mdiform.ClientID + "`.`bill` where date(`Date`) between date(@fromDate) and date(@toDate) and `status` <>'-1' order by `Doctor`, `BillNo`;"
             End If
             Dim cmd As New MySqlCommand(Query, cn)

@@ -396,7 +396,7 @@ Partial Public Class FrmStatements
         Dim s As String = DtpFromDate.Value.Year & "-" & DtpFromDate.Value.Month & "-01"
         Dim range As String = " date(`Date`) >= date(@MonthStart) and date(`Date`) < date(@FromDate) "
         GetLastClosing = Val(TxtOpBalance.Text)
-        Query = "SELECT IFNULL((SELECT sum(IFNULL((Select `Recieved` from `" & mdiform.ClientID & "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) "
+        Query = "SELECT IFNULL((SELECT sum(IFNULL((Select sum(`Recieved`) from `" & mdiform.ClientID & "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) "
         Query += " FROM `" & mdiform.ClientID & "`.`bill` where" & range & "and `status` <>'-1'),0) "
         Query += " + IFNULL((SELECT sum(`Recieved`) FROM `" & mdiform.ClientID & "`.`billreceipt` where" & range & "and date(`Date`) <> (Select date(`Date`) from `" & mdiform.ClientID & "`.`bill` where `billreceipt`.`billNo`= `bill`.`billNo`)),0) "
         Query += " + IFNULL((SELECT sum(`Amount`) FROM `" & mdiform.ClientID & "`.`receipts` where" & range & "),0) "

@@ -35,18 +35,18 @@ Partial Public Class FrmStatements
             cn.Open()
             If Not chkDetailed.Checked Then
                 Query = "SELECT date(`Date`) as `Date`, sum(`Discount`) as `Discount`,sum(`Amount`) as `Amount`,  "
-                ' Only a receipt dated on the bill's own day is matched, and LIMIT 1 keeps just
-                ' one such row per bill. IFNULL turns a bill with no same-day receipt into 0 so
+                ' Only receipts dated on the bill's own day are matched, and all of them are
+                ' added up per bill. IFNULL turns a bill with no same-day receipt into 0 so
                 ' the sums and the balance arithmetic below stay numeric.
-                Query += " sum(IFNULL((Select `Recieved` from scanning.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) as `Received`, "
-                Query += " sum(IFNULL((Select `Card` from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0)) as `Card` "
+                Query += " sum(IFNULL((Select sum(`Recieved`) from scanning.billreceipt where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) as `Received`, "
+                Query += " sum(IFNULL((Select sum(`Card`) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0)) as `Card` "
                 ' Both dates are inclusive because each side is reduced to a date. Bills with
                 ' status '-1' are left out. The summary query returns one row per calendar day.
                 Query += " FROM scanning.bill where date(`Date`) between date('" + Format(DtpFromDate.Value, "yyyy-MM-dd") + "') and date('" + Format(DtpToDate.Value, "yyyy-MM-dd") + "')  and `status` <>'-1' group by date(`Date`) asc;"
             Else
                 Query = "SELECT date(`Date`) as `Date`,`BillNo`, `Doctor`, `Discount`,`Amount`,`Cid`, (Select `Name` from Customer where `Customer`.`Cid`=`Bill`.`Cid`) as `Name`, "
-                Query += " IFNULL((Select (`Recieved`) as `Recieved` from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Received`, "
-                Query += " IFNULL((Select `Card` from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`) limit 1),0) as `Card` "
+                Query += " IFNULL((Select sum(`Recieved`) as `Recieved` from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Received`, "
+                Query += " IFNULL((Select sum(`Card`) from `" + mdiform.ClientID + "`.`billreceipt` where `Bill`.`BillNo`=`BillReceipt`.`BillNo` and Date(`Bill`.`Date`)=Date(`BillReceipt`.`Date`)),0) as `Card` "
                 Query += " FROM `" + mdiform.ClientID + "`.`bill` where date(`Date`) between date('" + Format(DtpFromDate.Value, "yyyy-MM-dd") + "') and date('" + Format(DtpToDate.Value, "yyyy-MM-dd") + "') and `status` <>'-1';"
             End If
             Dim bill_cmd As New MySqlCommand(Query, cn)

@@ -98,6 +98,12 @@ Public Class StatementsTests
         Assert.Equal("1420.00", rows(rows.Count - 1)(6))
         Dim i = rows.FindIndex(Function(r) r(1) = "900002")
         Assert.Equal({"Ravi Sen", "Dr Sen", "500.00", "0.00", "0.00", "500.00"}, rows(i).Skip(2).ToArray())
+        ' Two payments on the bill's own day are both received.
+        Exec("INSERT INTO scanning.billreceipt (BillNo, `Date`, cID, Amount, Recieved, Balance, Card) VALUES (900002,'2020-02-10',990002,500,100,400,0),(900002,'2020-02-10',990002,400,150,250,0);")
+        Run(Sub() Click(f.BtnView))
+        rows = Grid(f)
+        i = rows.FindIndex(Function(r) r(1) = "900002")
+        Assert.Equal({"250.00", "250.00"}, rows(i).Skip(6).ToArray())
         Dim opened = Run(Function()
                              f.DataGridView1.CurrentCell = f.DataGridView1.Rows(i).Cells(1)
                              f.DataGridView1.GetType().GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView1, {New DataGridViewCellEventArgs(1, i)})
