@@ -126,11 +126,10 @@ Public Class FrmTestEdit
             ' Only rows whose RowState has changed are sent, including rows added, edited or
             ' deleted since the last load.
             da.Update(DT)
-        Catch ex As MySqlException
-            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
-        Finally
             MsgBox("Data saved Successfully")
             DataChanged = False
+        Catch ex As MySqlException
+            MessageBox.Show("Cannot connect to database: " & ex.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -305,7 +304,7 @@ Public Class FrmTestEdit
         If DGW1.CurrentCell.ColumnIndex = 8 Or DGW1.CurrentCell.ColumnIndex = 9 Or DGW1.CurrentCell.ColumnIndex = 10 Or DGW1.CurrentCell.ColumnIndex = 14 Then
             TxtRef.Top = DGW1.Bottom - TxtRef.Height - 30
             TxtRef.Visible = True
-            TxtRef.Text = DGW1.CurrentCell.Value
+            TxtRef.Text = Convert.ToString(DGW1.CurrentCell.Value)
         Else
             TxtRef.Visible = False
         End If

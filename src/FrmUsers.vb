@@ -138,10 +138,9 @@ Public Class FrmUsers
             DGW1.EndEdit()
             Me.BindingContext(DT).EndCurrentEdit()
             da.Update(DT)
+            MsgBox("Data saved Successfully")
         Catch myerror As MySql.Data.MySqlClient.MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
-        Finally
-            MsgBox("Data saved Successfully")
         End Try
     End Sub
 
