@@ -190,7 +190,7 @@ Public Class FrmLabSettings
                         ' The file is re-encoded as JPEG before storing, whatever the file's
                         ' actual content.
                         image.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-                        cmd.Parameters.AddWithValue("@Picture", ms.GetBuffer())
+                        cmd.Parameters.AddWithValue("@Picture", ms.ToArray())
                     End Using
                 End Using
             Else
@@ -348,7 +348,7 @@ Public Class FrmLabSettings
                 Using image As Image = Image.FromFile(dlg.FileName)
                     Using ms As New System.IO.MemoryStream()
                         image.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-                        cmd.Parameters.AddWithValue("@Picture", ms.GetBuffer())
+                        cmd.Parameters.AddWithValue("@Picture", ms.ToArray())
                     End Using
                 End Using
             Else

@@ -165,7 +165,7 @@ Public Class FrmUsers
                 Using Imgx As Image = Image.FromFile(dialog.FileName)
                     Using memstream As New System.IO.MemoryStream()
                         Imgx.Save(memstream, System.Drawing.Imaging.ImageFormat.Jpeg)
-                        cmd.Parameters.AddWithValue("@Picture", memstream.GetBuffer())
+                        cmd.Parameters.AddWithValue("@Picture", memstream.ToArray())
                     End Using
                 End Using
             Else
@@ -213,10 +213,13 @@ Public Class FrmUsers
     End Sub
 
     Private Sub DGW1_CellEnter(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGW1.CellEnter
-        If Not IsDBNull(DT.Rows(DGW1.CurrentRow.Index).Item("Signature")) Then
-            Dim img = CType(DT.Rows(DGW1.CurrentRow.Index).Item("Signature"), Byte())
+        Dim drv = TryCast(DGW1.CurrentRow.DataBoundItem, DataRowView)
+        If drv IsNot Nothing AndAlso Not IsDBNull(drv.Item("Signature")) Then
+            Dim img = CType(drv.Item("Signature"), Byte())
             Dim ms As New IO.MemoryStream(img)
-            PctSign.Image = Image.FromStream(ms)
+            Using tmpImg As Image = Image.FromStream(ms)
+                PctSign.Image = New Bitmap(tmpImg)
+            End Using
             PctSign.SizeMode = PictureBoxSizeMode.StretchImage
             ms.Close()
         Else
