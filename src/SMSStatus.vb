@@ -37,7 +37,7 @@ Public Class SMSStatus
             End If
             cn.Close()
         Catch myerror As MySqlException
-            MessageBox.Show("Cannot connect to database: " + myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+            MessageBox.Show("Cannot connect to database: " + myerror.Message, "Error Connection", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             cn.Dispose()
         End Try
@@ -58,7 +58,8 @@ Public Class SMSStatus
                 End If
                 cn.Close()
             Catch myerror As MySqlException
-                MessageBox.Show("Cannot connect to database: " + myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+                MessageBox.Show("Cannot connect to database: " + myerror.Message, "Error Connection", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Return ""
             Finally
                 cn.Dispose()
             End Try
@@ -99,15 +100,18 @@ Public Class SMSStatus
         SMSFormat = GenerateSMSFormat(SMSBillNo)
         If SMSFormat <> "" Then
             Try
-                Dim request As WebRequest = WebRequest.Create(mdiform.SmsString1 & mdiform.SMSUserID & "&password=" & mdiform.SMSPassword & "&" & SMSFormat & "&senderid=" & mdiform.SMSSenderID & mdiform.SmsString2)
+                Dim TextStart As Integer = SMSFormat.IndexOf("&text=") + 6
+                Dim request As WebRequest = WebRequest.Create(mdiform.SmsString1 & mdiform.SMSUserID & "&password=" & mdiform.SMSPassword & "&" & SMSFormat.Substring(0, TextStart) & Uri.EscapeDataString(SMSFormat.Substring(TextStart)) & "&senderid=" & mdiform.SMSSenderID & mdiform.SmsString2)
 
-                Dim response = request.GetResponse()
-                Dim dataStream As Stream = response.GetResponseStream()
-                Dim reader As New StreamReader(dataStream)
-                Dim responseFromServer As String = reader.ReadToEnd()
-                WebBrowser1.DocumentText = responseFromServer.Replace("{", "").Replace(":", "   :   ").Replace(Chr(34), "").Replace("}", "").Replace(",", vbLf)
-                reader.Close()
-                response.Close()
+                Using response = request.GetResponse()
+                    Dim dataStream As Stream = response.GetResponseStream()
+                    Using reader As New StreamReader(dataStream)
+                        Dim responseFromServer As String = reader.ReadToEnd()
+                        WebBrowser1.DocumentText = responseFromServer.Replace("{", "").Replace(":", "   :   ").Replace(Chr(34), "").Replace("}", "").Replace(",", vbLf)
+                        reader.Close()
+                    End Using
+                    response.Close()
+                End Using
                 Timer1.Enabled = True
             Catch ex As Exception
                 MsgBox("Error Sending SMS : " & ex.Message, MsgBoxStyle.Information)

@@ -315,7 +315,7 @@ Public Class ResultsTests
     <Fact>
     Public Sub Sms_AlertIsSentToTheGatewayAndAnswered()
         License()
-        Dim bill As String = NewBill("SMS PATIENT", "6", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|14.0")
+        Dim bill As String = NewBill("SMS & PATIENT", "6", "1|Haemoglobin|HAEMATOLOGY|g/dL|13.0 - 17.0|14.0")
         Sink.Clear()
         Run(Sub()
                 Dim t As tech = Open(bill)
@@ -326,7 +326,9 @@ Public Class ResultsTests
             End Sub)
         Dim sms As List(Of String) = Sink.Files("sms-*.txt")
         Assert.Single(sms)
-        Assert.Contains("user=jalmeto&password=smspass&mobile=9000000001&text=Dear Mr SMS PATIENT, Your Test Report is ready.", sms(0))
+        Assert.Contains("user=jalmeto&password=smspass&mobile=9000000001&text=Dear Mr SMS & PATIENT, Your Test Report is ready.", sms(0))
+        ' The ampersand of the name is sent encoded, as part of the text.
+        Assert.Contains("text=Dear%20Mr%20SMS%20%26%20PATIENT", sms(0))
         Assert.Contains("&senderid=JALMET", sms(0))
     End Sub
 
