@@ -231,7 +231,7 @@ Partial Public Class customer1
                 MsgBox("The Email ID entered Seems Wrong. Please Correct")
                 CusEmail.BackColor = Color.OrangeRed
                 CusEmail.Focus()
-                NoError = False
+                Return False
             Else
                 NoError = True
             End If
@@ -381,7 +381,7 @@ Partial Public Class customer1
             read = cm.ExecuteReader
             If read.HasRows Then
                 Do While read.Read
-                    FormatReferralSMS = FormatReferralSMS & Trim(read.Item("TotalCollection"))
+                    FormatReferralSMS = FormatReferralSMS & Trim(read.Item("TotalCollection").ToString())
                 Loop
             End If
             FormatReferralSMS = FormatReferralSMS & ". For Details Call 04950000000"
@@ -407,6 +407,7 @@ Partial Public Class customer1
     End Sub
 
     Private Sub DataGridView1_CellClick1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
+        If e.RowIndex < 0 Then Exit Sub
 
 
         clear()
@@ -625,7 +626,7 @@ Partial Public Class customer1
     Private Sub DGW1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGW1.CellEndEdit
         'formats the Amount column
         If DGW1.CurrentCell.ColumnIndex = 3 And DGW1.CurrentCell.RowIndex < DGW1.RowCount Then
-            If DGW1.CurrentCell.Value <> "" Then
+            If IsNumeric(DGW1.CurrentCell.Value) Then
                 DGW1.CurrentCell.Value = FormatNumber(CDbl(DGW1.CurrentCell.Value), 2)
             Else
                 DGW1.CurrentCell.Value = "0.00"

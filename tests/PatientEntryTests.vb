@@ -106,6 +106,10 @@ Public Class PatientEntryTests
                         Assert.False(f.VerifyData())
                         Assert.Equal("The Email ID entered Seems Wrong. Please Correct", LastMessage())
                     Next
+                    ' A long age confirmed after it doesn't let the wrong e-mail through.
+                    f.CusAge.Text = "101"
+                    Assert.False(f.VerifyData())
+                    f.CusAge.Text = "30"
                     f.CusEmail.Text = "rule.check@mail.example"
                     Assert.True(f.VerifyData())
                     f.CusAge.Text = ""
