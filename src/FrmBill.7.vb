@@ -315,6 +315,7 @@ Partial Public Class FrmBill
     End Sub
 
     Private Sub DGW1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DGW1.KeyDown
+        If DGW1.CurrentRow Is Nothing Then Exit Sub
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Then
             If DGW1.CurrentRow.Index = DGW1.Rows.Count - 1 Then
                 TxtTests.Focus()

@@ -4,6 +4,7 @@ Partial Public Class customer1
 
 
     Private Sub DGW1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles DGW1.KeyDown
+        If DGW1.CurrentRow Is Nothing Then Exit Sub
         If (e.KeyCode = Keys.Enter) Then
             If DGW1.CurrentRow.Index = DGW1.Rows.Count - 1 Then
                 TxtTests.Focus()
@@ -26,7 +27,7 @@ Partial Public Class customer1
             If mdiform.AutoRecieve.ToLower = "yes" Then
                 ' With auto-receive, the cash advance is set to total minus discount after every
                 ' change to the bill.
-                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - If(IsNumeric(TxtDiscount.Text), CDbl(TxtDiscount.Text), 0), 2)
                 updateBalance()
             End If
         ElseIf (e.KeyCode = Keys.Down) Then
@@ -125,7 +126,7 @@ Partial Public Class customer1
         Dim SS As Decimal
         ' Val guards the conversion, so an empty or zero discount counts as 0.
         If Val(TxtDiscount.Text) > 0 Then SS = Convert.ToDecimal(TxtDiscount.Text)
-        ' With a zero total, the grand total and balance keep their previous text.
+        ' With a zero total, the grand total and balance are shown as zero.
         If Val(TxtTotal.Text) > 0 Then
             Dim S1 As Decimal = Decimal.Add(Convert.ToDecimal(txtAdv.Text), Convert.ToDecimal(txtCard.Text))
             Dim S2 As Decimal = Convert.ToDecimal(TxtTotal.Text) - SS
@@ -133,6 +134,9 @@ Partial Public Class customer1
             ' Balance is total minus discount minus cash advance minus card.
             Dim S3 As Decimal = Convert.ToDecimal(TxtTotal.Text) - SS - S1
             TxtBalance.Text = FormatNumber(CDbl(Trim(Str(S3))), 2)
+        Else
+            GTotal.Text = FormatNumber(0, 2)
+            TxtBalance.Text = FormatNumber(0, 2)
         End If
     End Sub
     Private Sub TxtTests_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles TxtTests.KeyDown
@@ -157,7 +161,7 @@ Partial Public Class customer1
                 AddTests(DgwTests.Rows(0).Cells(0).Value, DgwTests.Rows(0).Cells(3).Value)
                 updateTotal()
                 If mdiform.AutoRecieve.ToLower = "yes" Then
-                    txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+                    txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - If(IsNumeric(TxtDiscount.Text), CDbl(TxtDiscount.Text), 0), 2)
                     updateBalance()
                 End If
                 TxtTests.Text = ""
@@ -204,7 +208,7 @@ Partial Public Class customer1
 
         updateTotal()
         If mdiform.AutoRecieve.ToLower = "yes" Then
-            txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+            txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - If(IsNumeric(TxtDiscount.Text), CDbl(TxtDiscount.Text), 0), 2)
             updateBalance()
         End If
         TxtTests.Text = ""
@@ -250,13 +254,17 @@ Partial Public Class customer1
         If e.KeyCode = Keys.Escape Then
             DgwTests.Visible = False
             TxtTests.Text = ""
-            ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+            If DGW1.Rows.Count = 0 Then
+                TxtTests.Focus()
+            Else
+                ReposTestText(DGW1.Rows(DGW1.Rows.Count - 1).Index)
+            End If
         End If
         If e.KeyCode = Keys.Enter Then
             AddTests(DgwTests.CurrentRow.Cells(0).Value, DgwTests.CurrentRow.Cells(3).Value)
             updateTotal()
             If mdiform.AutoRecieve.ToLower = "yes" Then
-                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
+                txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - If(IsNumeric(TxtDiscount.Text), CDbl(TxtDiscount.Text), 0), 2)
                 updateBalance()
             End If
             TxtTests.Text = ""
@@ -314,11 +322,13 @@ Partial Public Class customer1
 
     Private Sub TxtDiscount_TextChanged(sender As System.Object, e As System.EventArgs) Handles TxtDiscount.TextChanged
         If mdiform.AutoRecieve.ToLower = "yes" Then
-            ' A zero discount leaves the advance unchanged. The balance is still recomputed below.
+            ' A zero or empty discount sets the advance to the full total. The balance is still recomputed below.
             If Not Val(TxtDiscount.Text) = 0 Then
 
                 txtAdv.Text = FormatNumber(CDbl(TxtTotal.Text) - CDbl(TxtDiscount.Text), 2)
 
+            Else
+                txtAdv.Text = FormatNumber(If(IsNumeric(TxtTotal.Text), CDbl(TxtTotal.Text), 0), 2)
             End If
         End If
         updateBalance()
