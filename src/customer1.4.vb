@@ -28,7 +28,7 @@ Partial Public Class customer1
 
         ' An age of 0 prints no years, leaving only the month text. The years and months are
         ' joined with no separator.
-        If CusAge.Text <> 0 Then
+        If Val(CusAge.Text) <> 0 Then
             yr = CusAge.Text
         Else
             yr = ""
