@@ -68,9 +68,9 @@ Partial Public Class customer1
 
         Dim sn As Integer = tMargin + 190
         Dim DHeight As Integer
-        ' Row spacing depends on the number of tests: under 6 rows use 25, 7 to 9 use 18, and 11
-        ' to 29 use 15. Counts of exactly 6 or 10, and 30 or more, fall through to 25.
-        If DGW1.RowCount < 6 Then DHeight = 25 Else If DGW1.RowCount > 6 And DGW1.RowCount < 10 Then DHeight = 18 Else If DGW1.RowCount > 10 And DGW1.RowCount < 30 Then DHeight = 15 Else DHeight = 25
+        ' Row spacing depends on the number of tests: under 6 rows use 25, 6 to 9 use 18, and 10
+        ' or more use 15, so 16 rows on a page stay above the line at 440.
+        If DGW1.RowCount < 6 Then DHeight = 25 Else If DGW1.RowCount >= 6 And DGW1.RowCount < 10 Then DHeight = 18 Else DHeight = 15
         Dim Counter As Integer = 0
 
         ' Test rows start at StartTest rather than 0, so a continued page skips rows already
@@ -84,7 +84,7 @@ Partial Public Class customer1
 
             ' At most 16 tests go on one page. The next row index is saved before the loop exits
             ' so the following page starts there.
-            If Counter >= 16 Then
+            If Counter >= 16 AndAlso t < DGW1.RowCount - 1 Then
                 Counter = 0
                 StartTest = t + 1
                 e.HasMorePages = True
@@ -99,18 +99,18 @@ Partial Public Class customer1
         sn = 450
         e.Graphics.DrawString("Total", bFont, System.Drawing.Brushes.Black, 510, sn)
         e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 590, sn)
-        e.Graphics.DrawString(TxtTotal.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtTotal.Text, pFont).Width, sn)
+        e.Graphics.DrawString(TxtTotal.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtTotal.Text, bFont).Width, sn)
 
         ' With a discount, Total, Discount and G.Total take the right column and Advance and
         ' Balance move to the left. Without one, all figures share the right column.
         If Val(TxtDiscount.Text) > 0 Then
             e.Graphics.DrawString("Discount", bFont, System.Drawing.Brushes.Black, 510, sn + 25)
             e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 590, sn + 25)
-            e.Graphics.DrawString(TxtDiscount.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtDiscount.Text, pFont).Width, sn + 25)
+            e.Graphics.DrawString(TxtDiscount.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtDiscount.Text, bFont).Width, sn + 25)
 
             e.Graphics.DrawString("G.Total", bFont, System.Drawing.Brushes.Black, 510, sn + 50)
             e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 590, sn + 50)
-            e.Graphics.DrawString(GTotal.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(GTotal.Text, pFont).Width, sn + 50)
+            e.Graphics.DrawString(GTotal.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(GTotal.Text, bFont).Width, sn + 50)
 
             e.Graphics.DrawString("Advance", bFont, System.Drawing.Brushes.Black, 150, sn + 25)
             e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 230, sn + 25)
@@ -120,7 +120,7 @@ Partial Public Class customer1
             e.Graphics.DrawString(FormatNumber(Val(txtAdv.Text.Replace(",", "")) + Val(txtCard.Text.Replace(",", "")), 2), bFont, System.Drawing.Brushes.Black, 360 - e.Graphics.MeasureString(FormatNumber(Val(txtAdv.Text.Replace(",", "")) + Val(txtCard.Text.Replace(",", "")), 2), pFont).Width, sn + 25)
             e.Graphics.DrawString("Balance", bFont, System.Drawing.Brushes.Black, 150, sn + 50)
             e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 230, sn + 50)
-            e.Graphics.DrawString(TxtBalance.Text, bFont, System.Drawing.Brushes.Black, 360 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, sn + 50)
+            e.Graphics.DrawString(TxtBalance.Text, bFont, System.Drawing.Brushes.Black, 360 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, sn + 50)
 
             e.Graphics.DrawLine(System.Drawing.Pens.Black, 400, 440, 400, 530)
         Else
@@ -129,7 +129,7 @@ Partial Public Class customer1
             e.Graphics.DrawString(FormatNumber(Val(txtAdv.Text.Replace(",", "")) + Val(txtCard.Text.Replace(",", "")), 2), bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(FormatNumber(Val(txtAdv.Text.Replace(",", "")) + Val(txtCard.Text.Replace(",", "")), 2), pFont).Width, sn + 25)
             e.Graphics.DrawString("Balance", bFont, System.Drawing.Brushes.Black, 510, sn + 50)
             e.Graphics.DrawString(":", bFont, System.Drawing.Brushes.Black, 590, sn + 50)
-            e.Graphics.DrawString(TxtBalance.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtBalance.Text, pFont).Width, sn + 50)
+            e.Graphics.DrawString(TxtBalance.Text, bFont, System.Drawing.Brushes.Black, 720 - e.Graphics.MeasureString(TxtBalance.Text, bFont).Width, sn + 50)
 
         End If
         e.Graphics.DrawString("Printed By :", sFont, System.Drawing.Brushes.Black, 50, sn)
