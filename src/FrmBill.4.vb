@@ -121,8 +121,8 @@ Partial Public Class FrmBill
     End Sub
 #Region "For Regular Printer"
     ''' <summary>
-    ''' Draws the receipt as one page. HasMorePages is never set, so rows that run past the paper
-    ''' edge are not carried to a second page.
+    ''' Draws the receipt. Rows that would run past the page bottom, and the totals when no room is
+    ''' left for them, go on to the next page.
     ''' </summary>
     Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
         Dim MyString As SizeF
@@ -207,6 +207,11 @@ Partial Public Class FrmBill
             i = 0
             ' Starts from StartTest, which PrintSmall resets to 0 so every row is printed.
             For r = StartTest To DGW1.RowCount - 1
+                If billHead + rate * 2 > e.MarginBounds.Bottom And r > StartTest Then
+                    StartTest = r
+                    e.HasMorePages = True
+                    Exit Sub
+                End If
                 billHead = billHead + rate
                 If Len(DGW1.Rows(r).Cells(2).Value) > 30 Then
                     e.Graphics.DrawString(DGW1.Rows(r).Cells(2).Value, sFont, Brushes.Black, 0, CSng(billHead + 2))
@@ -217,6 +222,11 @@ Partial Public Class FrmBill
                 ' starts at 250.
                 e.Graphics.DrawString(DGW1.Rows(r).Cells(3).Value, pFont, Brushes.Black, CSng(280 - e.Graphics.MeasureString(DGW1.Rows(r).Cells(3).Value, pFont).Width), CSng(billHead))
             Next
+            If billHead + rate + 120 > e.MarginBounds.Bottom And StartTest < DGW1.RowCount Then
+                StartTest = DGW1.RowCount
+                e.HasMorePages = True
+                Exit Sub
+            End If
             ' This leaves a 40-unit gap (rate + 15) below the last row before the totals rule.
             billHead = billHead + rate + 15
             e.Graphics.DrawLine(Pens.Black, 0, billHead, 300, billHead)

@@ -266,9 +266,15 @@ Partial Public Class customer1
             Dim hite As Integer = 25
             Dim ampp As Integer = 0
             Dim fr As Integer
-            ' Every row from StartTest onward goes on this one page, because HasMorePages is never
-            ' set.
+            ' Rows from StartTest onward go on this page until it is full; the rest follow on
+            ' later pages.
             For fr = StartTest To DGW1.RowCount - 1
+
+                If ttp + hite * 2 > e.MarginBounds.Bottom And fr > StartTest Then
+                    StartTest = fr
+                    e.HasMorePages = True
+                    Exit Sub
+                End If
 
                 ttp = ttp + hite
                 ' Column 2 holds the test name and column 3 the rate. Names over 30 characters use
@@ -283,6 +289,12 @@ Partial Public Class customer1
                 e.Graphics.DrawString(DGW1.Rows(fr).Cells(3).Value, pFont, Brushes.Black, 280 - e.Graphics.MeasureString(DGW1.Rows(fr).Cells(3).Value, pFont).Width, ttp)
 
             Next
+
+            If ttp + hite + 120 > e.MarginBounds.Bottom And StartTest < DGW1.RowCount Then
+                StartTest = DGW1.RowCount
+                e.HasMorePages = True
+                Exit Sub
+            End If
 
             ttp = ttp + hite + 15
             e.Graphics.DrawLine(Pens.Black, 0, ttp, 300, ttp)

@@ -199,6 +199,16 @@ Public Class OldBillTests
                 Assert.Equal("CBC^G|Haemoglobin^T|Total W.B.C Count^T|Neutrophils^T|Lymphocytes^T|Fasting Blood Sugar^T",
                              CStr(f.GetType().GetField("TestsToRequest", Flags).GetValue(f)))
             End Sub)
+        ' A receipt with more tests than one page holds goes on to a second page.
+        Dim longBill As String = NewBill("OLD BILL LONG")
+        Exec("INSERT INTO scanning.Tests (BillNo, TestID, TestName, Rate) SELECT @p0, CONCAT('L', seq), CONCAT('Long Test ', seq), 10 FROM seq_1_to_40;", longBill)
+        Run(Sub()
+                Dim f As FrmBill = Open(longBill)
+                f.PrintDocument2.PrintController = New PreviewPrintController()
+                f.PrnLaser.Checked = False
+                f.btnPrint.PerformClick()
+                Assert.Equal(2, CType(f.PrintDocument2.PrintController, PreviewPrintController).GetPreviewPageInfo().Length)
+            End Sub)
     End Sub
 
     <Fact>
