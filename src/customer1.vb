@@ -50,12 +50,12 @@ Partial Public Class customer1
 
         ' The custom format "9" has no digit placeholder, so it always yields the literal "9" and
         ' the size argument is 9 whatever Me.Font.Size holds.
-        DataGridView1.DefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
-        DataGridView1.ColumnHeadersDefaultCellStyle.Font = New Font(DataGridView1.ColumnHeadersDefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
-        DGW1.DefaultCellStyle.Font = New Font(DGW1.DefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
-        DGW1.ColumnHeadersDefaultCellStyle.Font = New Font(DGW1.ColumnHeadersDefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
-        DgwTests.DefaultCellStyle.Font = New Font(DgwTests.DefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
-        DgwTests.ColumnHeadersDefaultCellStyle.Font = New Font(DgwTests.ColumnHeadersDefaultCellStyle.Font.Size, CSng(Me.Font.Size.ToString("9")))
+        DataGridView1.DefaultCellStyle.Font = New Font(DataGridView1.DefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
+        DataGridView1.ColumnHeadersDefaultCellStyle.Font = New Font(DataGridView1.ColumnHeadersDefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
+        DGW1.DefaultCellStyle.Font = New Font(DGW1.DefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
+        DGW1.ColumnHeadersDefaultCellStyle.Font = New Font(DGW1.ColumnHeadersDefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
+        DgwTests.DefaultCellStyle.Font = New Font(DgwTests.DefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
+        DgwTests.ColumnHeadersDefaultCellStyle.Font = New Font(DgwTests.ColumnHeadersDefaultCellStyle.Font.FontFamily, CSng(Me.Font.Size.ToString("9")))
 
         ' Levels build up: 1 hides history and quotes, 2 adds them without the IP field, 3 also
         ' shows IP. Any other value leaves the controls as designed.
