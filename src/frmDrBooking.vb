@@ -177,10 +177,9 @@ Public Class frmDrBooking
                         End If
                     End If
                 Loop
-                ' Set only when rows were read. With no matching bookings the label keeps its
-                ' previous text.
-                lblTotal.Text = ToatlAmount
             End If
+            ' Set on every load, so with no matching bookings the label shows 0.
+            lblTotal.Text = ToatlAmount
             cn1.Close()
         Catch myerror As MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
@@ -336,6 +335,8 @@ Public Class frmDrBooking
                     ' the token box, and setting the token afterwards keeps the loaded value.
                     dtVDate.Value = Trim(read.Item("date"))
                     CboDr.Text = GetDRName(Trim(read.Item("DID")))
+                    ' The doctor change handler clears the booking ID, so it is set again here.
+                    lblBookingID.Text = bid
                     DrID = Trim(read.Item("DID"))
                     txtTocken.Text = Trim(read.Item("tno"))
                     txtfee.Text = Trim(read.Item("Fees"))
@@ -477,6 +478,7 @@ Public Class frmDrBooking
             If n > 0 Then
                 If txtTocken.Text = "" Then
                     txtTocken.Text = tocken
+                    lblBookingID.Text = objCmd.LastInsertedId.ToString()
                 End If
                 chkToken.Checked = False
                 ' Disabled so a second click cannot insert the same booking again. Changing the
@@ -532,15 +534,16 @@ Public Class frmDrBooking
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' Matches on the exact date-time to the second and on the token only. LIMIT 1 removes at
+        ' Matches on the exact date-time to the second, the doctor and the token. LIMIT 1 removes at
         ' most one row, so dtVDate must still hold the loaded booking's time.
-        Query = "DELETE FROM `" & mdiform.ClientID & "`.`dbooking` WHERE `Date` ='" & Format(dtVDate.Value, "yyyy-MM-dd H:mm:ss") & "' and `TNO`= @TNO limit 1"
+        Query = "DELETE FROM `" & mdiform.ClientID & "`.`dbooking` WHERE `Date` ='" & Format(dtVDate.Value, "yyyy-MM-dd H:mm:ss") & "' and `DID`= @DID and `TNO`= @TNO limit 1"
 
         Dim objCmd As MySqlCommand
         Try
             cn.Open()
             objCmd = New MySqlCommand(Query, cn)
             objCmd.Parameters.AddWithValue("@TNO", txtTocken.Text)
+            objCmd.Parameters.AddWithValue("@DID", lblDID.Text)
             Dim n As Integer
             n = objCmd.ExecuteNonQuery()
             If n > 0 Then
