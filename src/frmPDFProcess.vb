@@ -283,7 +283,12 @@ Public Class frmPDFProcess
             End If
             ' Only the first page is rendered for the preview.
             Dim img As Image = pdf.SaveAsImage(0)
+            pdf.Close()
+            Dim oldImg As Image = picPreview.Image
             picPreview.Image = img
+            If Not IsNothing(oldImg) Then
+                oldImg.Dispose()
+            End If
         End If
     End Sub
 
@@ -323,6 +328,7 @@ Public Class frmPDFProcess
             ' Desktop\_Results.pdf. A source file on the desktop therefore keeps its own name and
             ' is left as it was.
             pdf.SaveToFile(My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & "_" & System.IO.Path.GetFileName(PDFFileName))
+            pdf.Close()
             MsgBox("PDF File saved to Desktop!", MsgBoxStyle.Information)
         Else
             MsgBox("Please Select The PDF File to Convert", MsgBoxStyle.Information)

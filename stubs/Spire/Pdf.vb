@@ -1,5 +1,5 @@
 ' Stand-in for the commercial Spire.Pdf library, which no package registry serves.
-' Only the members frmPDFProcess calls: load a PDF, stamp images onto its pages and save it, all through PDFsharp.
+' Only the members frmPDFProcess calls: load a PDF, stamp images onto its pages, save and close it, all through PDFsharp.
 ' SaveAsImage would need a PDF renderer: here it is a plain stand-in that returns a blank page-sized image.
 Imports PdfSharp.Drawing
 Imports PdfSharp.Pdf.IO
@@ -44,6 +44,13 @@ Namespace Spire.Pdf
                 p.Canvas.Close()
             Next
             doc.Save(fileName)
+        End Sub
+
+        Public Sub Close()
+            For Each p As PdfPageBase In pageList
+                p.Canvas.Close()
+            Next
+            doc.Dispose()
         End Sub
     End Class
 
