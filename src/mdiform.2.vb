@@ -232,7 +232,7 @@ Partial Public Class mdiform
             read.Close()
             ' %h is the 12-hour clock with no AM/PM, so a bill saved at 14:05 shows as "02:05".
             Query = "SELECT  BillNo, Name,Age,Status, date_format(`Date`,_utf8'%h:%i') as Time FROM `" & ClientID & "`.`DayView`" _
-                & " where  date_format(`Date`, _utf8'%d-%b-%Y')='" & Calendar1.SelectionRange.Start.Date.ToString("dd-MMM-yyyy") & " ' "
+                & " where  date_format(`Date`, _utf8'%d-%b-%Y')='" & Calendar1.SelectionRange.Start.Date.ToString("dd-MMM-yyyy", System.Globalization.CultureInfo.InvariantCulture) & "' "
             Dim com2 As New MySqlCommand(Query, cn)
             read = com2.ExecuteReader
             ' The grid is cleared even when the day has no bills, so a reload never shows
@@ -274,10 +274,14 @@ Partial Public Class mdiform
                 MsgBox("Please open the Software again")
                 End
             Else
-                ' For other MySQL errors the message is shown and the method carries on.
+                ' For other MySQL errors the message is shown; Retry runs the load again and
+                ' Cancel lets the method carry on.
                 ' Exceptions that are not MySqlException are not caught here.
-                MessageBox.Show("Cannot connect to database: " & ex.Message, _
-                    "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+                If MessageBox.Show("Cannot connect to database: " & ex.Message, _
+                    "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation) = DialogResult.Retry Then
+                    cn.Dispose()
+                    LoadSettings()
+                End If
             End If
         Finally
             ' cn is disposed on every path. It is rebuilt at the top of the next call.
