@@ -73,8 +73,9 @@ Partial Public Class mdiform
     End Sub
 
     Private Sub DGW1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGW1.CellClick
-        Dim xBill As String = DGW1.CurrentRow.Cells(0).Value
-        Dim xName As String = DGW1.CurrentRow.Cells(1).Value
+        If DGW1.CurrentRow Is Nothing Then Exit Sub
+        Dim xBill As String = Convert.ToString(DGW1.CurrentRow.Cells(0).Value)
+        Dim xName As String = Convert.ToString(DGW1.CurrentRow.Cells(1).Value)
 
         If xBill <> "" Then
             FrmBill.Show()
@@ -137,6 +138,7 @@ Partial Public Class mdiform
         Dim xPassword As String
         Dim xUsername As String
         Dim xFullName As String
+        Dim xConnResult As DialogResult = DialogResult.None
         Query = "SELECT * FROM `" & ClientID & "`.`login` WHERE (USER = @user AND PASSWORD = @password )"
         Try
             cn.Open()
@@ -167,12 +169,16 @@ Partial Public Class mdiform
             End If
             cn.Close()
         Catch myerror As MySql.Data.MySqlClient.MySqlException
-            MessageBox.Show("Cannot connect to database: " & _
+            xConnResult = MessageBox.Show("Cannot connect to database: " & _
                myerror.Message, "Error Connection", _
                 MessageBoxButtons.RetryCancel, MessageBoxIcon.Warning)
         Finally
             cn.Dispose()
         End Try
+        If xConnResult <> DialogResult.None Then
+            If xConnResult = DialogResult.Retry Then BtnGo.PerformClick()
+            Exit Sub
+        End If
         If UserName.Text = xUsername And Password.Text = xPassword And xMODE = "A" Then
             Status = 1
             Technician = xUsername
