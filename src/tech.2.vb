@@ -53,10 +53,14 @@ Partial Public Class tech
             SetHeaderNFooter()
             If ShowHead = True Then
                 If Not IsNothing(Header) Then
-                    gfx.DrawImage(Image.FromStream(Header), 0, 0, 600, TMargin - 15)
+                    Using headImage As System.Drawing.Image = Image.FromStream(Header)
+                        gfx.DrawImage(headImage, 0, 0, 600, TMargin - 15)
+                    End Using
                 End If
                 If Not IsNothing(Footer) Then
-                    gfx.DrawImage(Image.FromStream(Footer), 0, 840 - BMargin, 600, BMargin)
+                    Using footImage As System.Drawing.Image = Image.FromStream(Footer)
+                        gfx.DrawImage(footImage, 0, 840 - BMargin, 600, BMargin)
+                    End Using
                 End If
             End If
 
@@ -206,17 +210,16 @@ Partial Public Class tech
                             ElseIf rcbc("TestCode") = "PLT THRESHOLDS" Then
                             ElseIf rcbc("TestCode") = "ALARMS" Then
                             ElseIf Trim(rcbc("TestCode")) = "ESR" Then
-                                ' The value is converted to Integer implicitly, so a non-numeric
-                                ' value throws InvalidCastException. The Catch below does not
-                                ' handle it because it is not a MySqlException. An ESR of 0, or no
+                                ' The value goes through Val, so an empty or non-numeric value
+                                ' counts as 0. An ESR of 0, or no
                                 ' ESR row at all, hides the row and drops "WITH ESR" from the
                                 ' title.
-                                ESROK = Trim(rcbc("Value"))
+                                ESROK = Val(Trim(rcbc("Value")))
                                 If ESROK <> 0 Then
                                     gfx.DrawString(Trim(rcbc("TestName")), PdfFont7b, Brushes.Black, 40, Yfont)
                                     ' Values are right-aligned at x 190: a value 20 points wide
                                     ' starts at 170.
-                                    gfx.DrawString(Trim(rcbc("Value")), PdfFont7b, Brushes.Black, 190 - gfx.MeasureString(Trim(rcbc("Value")), PdfFont9).Width, Yfont)
+                                    gfx.DrawString(Trim(rcbc("Value")), PdfFont7b, Brushes.Black, 190 - gfx.MeasureString(Trim(rcbc("Value")), PdfFont7b).Width, Yfont)
                                     gfx.DrawString(Trim(rcbc("Unit")), PdfFont9, Brushes.Black, 195, Yfont)
                                     gfx.DrawString(Trim(rcbc("Range")), PdfFont9, Brushes.Black, 260, Yfont)
                                     Yfont += 20
@@ -242,7 +245,7 @@ Partial Public Class tech
                             ElseIf Trim(rcbc("TestCode")) = "WBC" Or Trim(rcbc("TestCode")) = "RBC" Or Trim(rcbc("TestCode")) = "PLT" Or Trim(rcbc("TestCode")) = "HGB" Then
                                 'HGB
                                 gfx.DrawString(Trim(rcbc("TestName")), PdfFont7b, Brushes.Black, 40, Yfont)
-                                gfx.DrawString(Trim(rcbc("Value")), PdfFont7b, Brushes.Black, 190 - gfx.MeasureString(Trim(rcbc("Value")), PdfFont9).Width, Yfont)
+                                gfx.DrawString(Trim(rcbc("Value")), PdfFont7b, Brushes.Black, 190 - gfx.MeasureString(Trim(rcbc("Value")), PdfFont7b).Width, Yfont)
                                 gfx.DrawString(Trim(rcbc("Unit")), PdfFont9, Brushes.Black, 195, Yfont)
                                 gfx.DrawString(Trim(rcbc("Range")), PdfFont9, Brushes.Black, 260, Yfont)
                                 Yfont += 20
@@ -292,14 +295,20 @@ Partial Public Class tech
                         WBC.SaveImage(WBCImage, ImageFormat.Png)
                         Dim w1Source As Bitmap = New Bitmap(WBCImage)
                         gfx.DrawImage(w1Source, 400, 230, 166, 108)
+                        w1Source.Dispose()
+                        WBCImage.Dispose()
                         Dim RBCImage As MemoryStream = New MemoryStream()
                         RBC.SaveImage(RBCImage, ImageFormat.Png)
                         Dim w2Source As Bitmap = New Bitmap(RBCImage)
                         gfx.DrawImage(w2Source, 400, 370, 166, 108)
+                        w2Source.Dispose()
+                        RBCImage.Dispose()
                         Dim PLTImage As MemoryStream = New MemoryStream()
                         PLT.SaveImage(PLTImage, ImageFormat.Png)
                         Dim w3Source As Bitmap = New Bitmap(PLTImage)
                         gfx.DrawImage(w3Source, 400, 520, 166, 108)
+                        w3Source.Dispose()
+                        PLTImage.Dispose()
                         If ESROK = 0 Then
                             gfx.DrawString("COMPLETE BLOOD COUNT", PdfFont8bu, Brushes.Black, 40, TMargin + 100)
                         Else
@@ -419,10 +428,13 @@ Partial Public Class tech
                     myCBCDB.Close()
 
                 Catch myerror As MySqlException
-                    ' Only MySqlException is handled here, and the chosen button is not read. A
-                    ' connection failure therefore leaves out the CBC section while the grid rows
+                    ' Only MySqlException is handled here. Retry builds the report again; Cancel
+                    ' leaves out the CBC section while the grid rows
                     ' are still printed.
-                    MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+                    If MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation) = DialogResult.Retry Then
+                        PdfReport(SaveOnly)
+                        Exit Sub
+                    End If
                 Finally
                     ' Dispose in Finally closes the connection even when reading fails.
                     myCBCDB.Dispose()
