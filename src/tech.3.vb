@@ -9,7 +9,7 @@ Partial Public Class tech
     ''' Checks each row's result (column 2) against the LowValue/HighValue of the test named in
     ''' column 1, and asks for confirmation on every out-of-range value. It returns False as soon as
     ''' the user answers No, which leaves later rows unchecked and keeps any Bold marks already set.
-    ''' Otherwise it returns True.
+    ''' It also returns False when the database check fails. Otherwise it returns True.
     ''' </summary>
     Public Function VerifyResult(ByVal AutoBold As Boolean) As Boolean
         Dim i As Integer
@@ -36,9 +36,9 @@ Partial Public Class tech
                                 If DGW1.Rows(i).Cells(3).Value = "Bold" Then DGW1.Rows(i).Cells(3).Value = ""
                             End If
                             ' Val reads only the leading number, so "13|12" gives 13 and the check
-                            ' runs. A stored bound of 0, or a pair starting with 0 such as "0|5",
-                            ' skips the low check for both sexes.
-                            If Val(read("LowValue")) <> 0 Then
+                            ' runs. A single stored bound of 0 skips the low check, while a pair
+                            ' such as "0|5" is still checked.
+                            If Val(read("LowValue")) <> 0 Or read("LowValue").ToString.Split("|").Count > 1 Then
                                 If Not IsDBNull(read("LowValue")) Then
                                     ' A bound with a pipe holds separate limits, male first and
                                     ' then the other. For example, "13|12" splits into 13 for Male
@@ -103,8 +103,8 @@ Partial Public Class tech
                                 End If
                             End If
 
-                            ' The high bound follows the same rules as the low bound: the leading
-                            ' Val must be non-zero, and pairs are male|other.
+                            ' For the high bound the leading Val must be non-zero, and pairs are
+                            ' male|other.
                             If Val(read("HighValue")) <> 0 Then
                                 If Not IsDBNull(read("HighValue")) Then
                                     If read("HighValue").ToString.Split("|").Count > 1 Then
@@ -167,6 +167,9 @@ Partial Public Class tech
                     cn.Close()
                 Catch myerror As MySql.Data.MySqlClient.MySqlException
                     MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
+                    tResponse = False
+                    VerifyResult = False
+                    Exit Function
                 Finally
                     cn.Dispose()
                 End Try
