@@ -38,6 +38,7 @@ Partial Public Class tech
             ' For example, 60 + 30 + 6 + 3 + 1 = 100 passes without a prompt.
             For i = 0 To DGW1.Rows.Count - 1
                 If DGW1.Rows(i).Cells(1).Value = "DIFFERENTIAL COUNT" Then
+                    total = 0
                     Dim k, x As Integer
                     x = i + 1
                     k = i + 5

@@ -198,6 +198,16 @@ Public Class ResultsTests
             End Sub)
         Assert.Equal("0", Scalar("SELECT Status FROM scanning.Bill WHERE BillNo=@p0;", bill))
         Assert.Equal("60", Scalar("SELECT Value FROM scanning.Tests WHERE BillNo=@p0 AND TestID='3';", bill))
+        ' Two differentials of 100 each are saved without the question.
+        Dim block() As String = {"0|DIFFERENTIAL COUNT|HAEMATOLOGY|||", "3|Neutrophils|HAEMATOLOGY|%||60", "4|Lymphocytes|HAEMATOLOGY|%||30",
+            "8|Eosinophils|HAEMATOLOGY|%||5", "9|Monocytes|HAEMATOLOGY|%||3", "10|Basophils|HAEMATOLOGY|%||2"}
+        Dim two As String = NewBill("", "0", block.Concat(block).ToArray())
+        Run(Sub()
+                Dim t As tech = Open(two)
+                ClearMessages()
+                t.BtnSave.PerformClick()
+                Assert.DoesNotContain(Messages, Function(m) m.Contains("The total is"))
+            End Sub)
     End Sub
 
     <Fact>
