@@ -379,7 +379,7 @@ Partial Public Class tech
                 ServerCn.Open()
                 ' The doctor is matched by name from the bill's Doctor column. An empty Email cell
                 ' stops the send.
-                Query = "SELECT `Email` FROM `" & mdiform.ClientID & "`.`Doctors` WHERE `name`= (select `Doctor` from scanning.`bill` where `billno`=@BillNo);"
+                Query = "SELECT `Email` FROM `" & mdiform.ClientID & "`.`Doctors` WHERE `name`= (select `Doctor` from `" & mdiform.ClientID & "`.`bill` where `billno`=@BillNo);"
                 Dim cmd As MySqlCommand = New MySqlCommand(Query, ServerCn)
                 cmd.Parameters.AddWithValue("@BillNo", TxtSid.Text)
                 Dim read As MySqlDataReader = cmd.ExecuteReader()
@@ -387,7 +387,7 @@ Partial Public Class tech
 
                     While read.Read
 
-                        If read("Email") <> "" Then
+                        If Not IsDBNull(read("Email")) AndAlso read("Email") <> "" Then
                             EmailID = read("Email")
                         Else
                             MsgBox("No Email Id Found For Doctor")
@@ -399,6 +399,7 @@ Partial Public Class tech
                     End While
                 Else
                     MsgBox("No Email Id Found For Doctor")
+                    Exit Sub
                 End If
 
                 ServerCn.Close()
