@@ -14,14 +14,14 @@ Public Class frmHistory
         Dim OldBill As String = ""
         Try
             Conn.Open()
-            Dim MyConnection As String = "SELECT  b.`date`, b.`cid`, b.`billno`, a.`testName`, a.`Value`, a.`Section`, a.`billNo`  FROM "
-            MyConnection = MyConnection + "(Select `Date`,`BillNo`, `Cid` from scanning.bill where `cid`=@cid) b left join  "
-            MyConnection = MyConnection + "(Select `TestName`, `Value`, `Section`, `billNo` From scanning.tests "
+            Dim HistoryQuery As String = "SELECT  b.`date`, b.`cid`, b.`billno`, a.`testName`, a.`Value`, a.`Section`, a.`billNo`  FROM "
+            HistoryQuery = HistoryQuery + "(Select `Date`,`BillNo`, `Cid` from scanning.bill where `cid`=@cid) b left join  "
+            HistoryQuery = HistoryQuery + "(Select `TestName`, `Value`, `Section`, `billNo` From scanning.tests "
             ' Comparing with '' also drops left-join rows that have no test (NULL value), so a
             ' bill with no entered value never appears.
-            MyConnection = MyConnection + ") a using (billno) where a.`value`<>'' order by b.`date` desc, "
-            MyConnection = MyConnection + "FIELD(a.`Section`, 'HAEMATOLOGY','CULTURE','BIOCHEMISTRY','MICROBIOLOGY','ENDOCRINOLOGY','URINE ANALYSIS','SEMEN ANALYSIS','SEROLOGY','IMMUNOLOGY','AUTOIMMUNITY TEST','STOOL ANALYSIS','INFECTIOUS','HISTOPATHOLOGY','CYTOLOGY','PERIPHERAL SMEAR','PPERITONIAL FLUID ANALYSIS','AUTO IMMUNITY','',' ')"
-            Dim Cmd As New MySqlCommand(MyConnection, Conn)
+            HistoryQuery = HistoryQuery + ") a using (billno) where a.`value`<>'' order by b.`date` desc, "
+            HistoryQuery = HistoryQuery + "FIELD(a.`Section`, 'HAEMATOLOGY','CULTURE','BIOCHEMISTRY','MICROBIOLOGY','ENDOCRINOLOGY','URINE ANALYSIS','SEMEN ANALYSIS','SEROLOGY','IMMUNOLOGY','AUTOIMMUNITY TEST','STOOL ANALYSIS','INFECTIOUS','HISTOPATHOLOGY','CYTOLOGY','PERIPHERAL SMEAR','PPERITONIAL FLUID ANALYSIS','AUTO IMMUNITY','',' ')"
+            Dim Cmd As New MySqlCommand(HistoryQuery, Conn)
             Cmd.Parameters.AddWithValue("@cid", LblCid.Text)
             Dim oReader As MySqlDataReader = Cmd.ExecuteReader()
             If oReader.HasRows Then
