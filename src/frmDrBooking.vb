@@ -109,7 +109,7 @@ Public Class frmDrBooking
         Query1 = "SELECT * FROM `" & mdiform.ClientID & "`.`cDoctors` where `Name`=@Name;"
 
         Dim objCmd As MySqlCommand
-        Dim ToatlAmount As Decimal
+        Dim TotalAmount As Decimal
         Try
             cn1.Open()
             objCmd = New MySqlCommand(Query1, cn1)
@@ -151,7 +151,7 @@ Public Class frmDrBooking
             objCmd.Parameters.AddWithValue("@DID", DID)
             ' Only bookings with Status "Y" count toward the total. Booked but unvisited fees are
             ' left out.
-            ToatlAmount = 0
+            TotalAmount = 0
             read1 = objCmd.ExecuteReader
             If read1.HasRows Then
                 Do While read1.Read
@@ -165,7 +165,7 @@ Public Class frmDrBooking
                     ' booking ID, and the chart prints cells 0 to 2.
                     raw = New String() {read1.Item("tno"), read1.Item("CNAME"), Format(read1.Item("Date"), "dd-MMM-yyyy hh:mm tt"), read1.Item("CID"), read1.Item("ID"), read1.Item("Fees"), read1.Item("Status")}
                     If read1.Item("Status") = "Y" Then
-                        ToatlAmount = ToatlAmount + read1.Item("Fees")
+                        TotalAmount = TotalAmount + read1.Item("Fees")
                     End If
                     DGW1.Rows.Add(raw)
                     If read1.Item("Status") <> "Y" Then
@@ -179,7 +179,7 @@ Public Class frmDrBooking
                 Loop
             End If
             ' Set on every load, so with no matching bookings the label shows 0.
-            lblTotal.Text = ToatlAmount
+            lblTotal.Text = TotalAmount
             cn1.Close()
         Catch myerror As MySqlException
             MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation)
