@@ -184,44 +184,44 @@ Public Class NoteCount
         ' Handled = True swallows the key. Only digits, Backspace (code 8), and a single "." or
         ' "," are let through, and the separator only while the box holds neither character.
         ' sender is used late-bound, which needs Option Strict Off.
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
 
     End Sub
 
     Private Sub TxtTen_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTen.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtTwenty_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTwenty.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtFifty_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtFifty.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtHundred_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtHundred.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtTwoHundrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTwoHundrd.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtFiveHundrd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtFiveHundrd.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtTwoThousnd_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTwoThousnd.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtOne_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtOne.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
     End Sub
 
     Private Sub TxtTwo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtTwo.KeyPress
-        e.Handled = Not (Char.IsDigit(e.KeyChar) Or Asc(e.KeyChar) = 8 Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
+        e.Handled = Not (Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Or ((e.KeyChar = "." Or e.KeyChar = ",") And sender.Text.IndexOf(".") = -1 And sender.Text.IndexOf(",") = -1))
 
     End Sub
 End Class

@@ -187,8 +187,7 @@ Public Class TestGroup
             Dim result As Integer
             If DGW1.CurrentRow.Index < DGW1.RowCount - 1 Then
                 result = MessageBox.Show("Do you Really want to Remove the Group?", "Delete Group?", MessageBoxButtons.YesNo)
-                ' 6 is DialogResult.Yes.
-                If result = 6 Then
+                If result = DialogResult.Yes Then
                     ' Cells(0) holds the group ID. The grid is then reloaded from the database.
                     RemoveGroup(DGW1.CurrentRow.Cells(0).Value)
                     loadGroupList()
@@ -612,7 +611,7 @@ Public Class TestGroup
             Dim result As Integer
             If DgwTestList.CurrentRow.Index < DgwTestList.RowCount Then
                 result = MessageBox.Show("Do you Really want to Remove the test from Group?", "Delete Test?", MessageBoxButtons.YesNo)
-                If result = 6 Then
+                If result = DialogResult.Yes Then
 
                     DgwTestList.Rows.Remove(DgwTestList.CurrentRow)
                 End If

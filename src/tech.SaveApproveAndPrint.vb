@@ -5,9 +5,8 @@ Partial Public Class tech
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
         Dim total As Decimal
-        Dim answer As String = 6
-        ' Starts at 6, the value of vbYes, so the save goes ahead without a prompt unless the bill
-        ' status is 8 or 9.
+        Dim answer As String = vbYes
+        ' Starts at vbYes, so the save goes ahead without a prompt unless the bill status is 8 or 9.
         If mdiform.BillStatus = "9" Or mdiform.BillStatus = "8" Then
             answer = MsgBox("The Report already Uploaded to Online" & vbNewLine & "Do you really want to Edit?", vbYesNo)
         End If
