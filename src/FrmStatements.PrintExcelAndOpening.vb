@@ -175,124 +175,124 @@ Partial Public Class FrmStatements
     Private Sub btnXL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXL.Click
 
         Using epk As New ExcelPackage
-        epk.Workbook.Properties.Author = "Northwind Tech"
-        epk.Workbook.Properties.Title = "EXPORTED Numbers"
-        epk.Workbook.Properties.Subject = "NORTHWIND TECH"
-        epk.Workbook.Properties.Created = Date.Now
-        'Create Excel EPPlus Package based on ExcelPackage
+            epk.Workbook.Properties.Author = "Northwind Tech"
+            epk.Workbook.Properties.Title = "EXPORTED Numbers"
+            epk.Workbook.Properties.Subject = "NORTHWIND TECH"
+            epk.Workbook.Properties.Created = Date.Now
+            'Create Excel EPPlus Package based on ExcelPackage
 
-        'Create Author and Title of Excel File
-        Dim ws = epk.Workbook.Worksheets.Add("Numbers")
-        Dim sflg As New SaveFileDialog
-        'Add New Sheet to Work Book
-        sflg.Filter = "Excel  File (*.xls)|*.xls*|All files (*.*)|*.*"
-        sflg.Title = "SELECT EXCEL FILE NAME AND PATH"
-        sflg.DefaultExt = "xlsx"
-        ' When both dates are equal, the suggested name carries only one date.
-        If DtpFromDate.Value = DtpToDate.Value Then
-            sflg.FileName = cboType.Text & "-" & cboParty.Text & "-" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xlsx"
-        Else
-            sflg.FileName = cboType.Text & "-" & cboParty.Text & "-" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & "-" & Format(DtpToDate.Value, "dd-MMM-yyyy") & ".xlsx"
-        End If
-        If sflg.ShowDialog = Windows.Forms.DialogResult.OK Then
-            If sflg.FileName <> "" Then
-                ' Grid row i goes to sheet row i+1, and grid column c goes to sheet column c+1,
-                ' because worksheet indexes start at 1.
-                For i As Integer = 0 To DataGridView1.RowCount - 1
-                    ' DimGray rows are exported as LightGray, while AliceBlue and Beige rows keep
-                    ' their grid colour.
-                    If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.DimGray Then
-                        ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
-                        ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.LightGray)
-                        ws.Row(i + 1).Style.Font.Bold = True
-                    ElseIf DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.AliceBlue Then
-                        ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
-                        ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.AliceBlue)
-                        ws.Row(i + 1).Style.Font.Bold = True
-                    ElseIf DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.Beige Then
-                        ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
-                        ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.Beige)
-                    End If
-                    ' Column 0 is always written as text.
-                    If Not IsNothing(DataGridView1(0, i).Value) Then
-                        ws.Cells(i + 1, 1).Value = DataGridView1(0, i).Value.ToString
-                    End If
-                    If Not IsNothing(DataGridView1(1, i).Value) Then
-                        ' Only text containing ".00" is written as a number with a 0.00 format, so
-                        ' "45.00" becomes 45. Values such as "12.50" stay text.
-                        If DataGridView1(1, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 2).Value = Val(DataGridView1(1, i).Value)
-                            ws.Cells(i + 1, 2).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 2).Value = DataGridView1(1, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(2, i).Value) Then
-                        If DataGridView1(2, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 3).Value = Val(DataGridView1(2, i).Value)
-                            ws.Cells(i + 1, 3).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 3).Value = DataGridView1(2, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(3, i).Value) Then
-                        If DataGridView1(3, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 4).Value = Val(DataGridView1(3, i).Value)
-                            ws.Cells(i + 1, 4).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 4).Value = DataGridView1(3, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(4, i).Value) Then
-                        If DataGridView1(4, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 5).Value = Val(DataGridView1(4, i).Value)
-                            ws.Cells(i + 1, 5).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 5).Value = DataGridView1(4, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(5, i).Value) Then
-                        If DataGridView1(5, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 6).Value = Val(DataGridView1(5, i).Value)
-                            ws.Cells(i + 1, 6).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 6).Value = DataGridView1(5, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(6, i).Value) Then
-                        If DataGridView1(6, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 7).Value = Val(DataGridView1(6, i).Value)
-                            ws.Cells(i + 1, 7).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 7).Value = DataGridView1(6, i).Value.ToString
-                        End If
-                    End If
-                    If Not IsNothing(DataGridView1(7, i).Value) Then
-                        If DataGridView1(7, i).Value.ToString.Contains(".00") Then
-                            ws.Cells(i + 1, 8).Value = Val(DataGridView1(7, i).Value)
-                            ws.Cells(i + 1, 8).Style.Numberformat.Format = "0.00"
-                        Else
-                            ws.Cells(i + 1, 8).Value = DataGridView1(7, i).Value.ToString
-                        End If
-                    End If
-                Next
-                ws.Cells.AutoFitColumns()
-
-                ' The check looks for "xlsx" anywhere in the path. If it is absent, ".xlsx" is
-                ' appended, so "stmt.xls" is saved as "stmt.xls.xlsx".
-                If sflg.FileName.Contains("xlsx") Then
-                    Dim savefile1 As FileInfo = New FileInfo(sflg.FileName)
-                    epk.SaveAs(savefile1)
-                    MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
-                Else
-                    Dim savefile1 As FileInfo = New FileInfo(sflg.FileName & ".xlsx")
-                    epk.SaveAs(savefile1)
-                    MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
-                End If
+            'Create Author and Title of Excel File
+            Dim ws = epk.Workbook.Worksheets.Add("Numbers")
+            Dim sflg As New SaveFileDialog
+            'Add New Sheet to Work Book
+            sflg.Filter = "Excel  File (*.xls)|*.xls*|All files (*.*)|*.*"
+            sflg.Title = "SELECT EXCEL FILE NAME AND PATH"
+            sflg.DefaultExt = "xlsx"
+            ' When both dates are equal, the suggested name carries only one date.
+            If DtpFromDate.Value = DtpToDate.Value Then
+                sflg.FileName = cboType.Text & "-" & cboParty.Text & "-" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & ".xlsx"
             Else
-                MsgBox("No File Name Selected", MsgBoxStyle.OkOnly)
+                sflg.FileName = cboType.Text & "-" & cboParty.Text & "-" & Format(DtpFromDate.Value, "dd-MMM-yyyy") & "-" & Format(DtpToDate.Value, "dd-MMM-yyyy") & ".xlsx"
             End If
-        End If
+            If sflg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                If sflg.FileName <> "" Then
+                    ' Grid row i goes to sheet row i+1, and grid column c goes to sheet column c+1,
+                    ' because worksheet indexes start at 1.
+                    For i As Integer = 0 To DataGridView1.RowCount - 1
+                        ' DimGray rows are exported as LightGray, while AliceBlue and Beige rows keep
+                        ' their grid colour.
+                        If DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.DimGray Then
+                            ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
+                            ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.LightGray)
+                            ws.Row(i + 1).Style.Font.Bold = True
+                        ElseIf DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.AliceBlue Then
+                            ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
+                            ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.AliceBlue)
+                            ws.Row(i + 1).Style.Font.Bold = True
+                        ElseIf DataGridView1.Rows(i).DefaultCellStyle.BackColor = Color.Beige Then
+                            ws.Row(i + 1).Style.Fill.PatternType = ExcelFillStyle.Solid
+                            ws.Row(i + 1).Style.Fill.BackgroundColor.SetColor(Color.Beige)
+                        End If
+                        ' Column 0 is always written as text.
+                        If Not IsNothing(DataGridView1(0, i).Value) Then
+                            ws.Cells(i + 1, 1).Value = DataGridView1(0, i).Value.ToString
+                        End If
+                        If Not IsNothing(DataGridView1(1, i).Value) Then
+                            ' Only text containing ".00" is written as a number with a 0.00 format, so
+                            ' "45.00" becomes 45. Values such as "12.50" stay text.
+                            If DataGridView1(1, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 2).Value = Val(DataGridView1(1, i).Value)
+                                ws.Cells(i + 1, 2).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 2).Value = DataGridView1(1, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(2, i).Value) Then
+                            If DataGridView1(2, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 3).Value = Val(DataGridView1(2, i).Value)
+                                ws.Cells(i + 1, 3).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 3).Value = DataGridView1(2, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(3, i).Value) Then
+                            If DataGridView1(3, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 4).Value = Val(DataGridView1(3, i).Value)
+                                ws.Cells(i + 1, 4).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 4).Value = DataGridView1(3, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(4, i).Value) Then
+                            If DataGridView1(4, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 5).Value = Val(DataGridView1(4, i).Value)
+                                ws.Cells(i + 1, 5).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 5).Value = DataGridView1(4, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(5, i).Value) Then
+                            If DataGridView1(5, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 6).Value = Val(DataGridView1(5, i).Value)
+                                ws.Cells(i + 1, 6).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 6).Value = DataGridView1(5, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(6, i).Value) Then
+                            If DataGridView1(6, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 7).Value = Val(DataGridView1(6, i).Value)
+                                ws.Cells(i + 1, 7).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 7).Value = DataGridView1(6, i).Value.ToString
+                            End If
+                        End If
+                        If Not IsNothing(DataGridView1(7, i).Value) Then
+                            If DataGridView1(7, i).Value.ToString.Contains(".00") Then
+                                ws.Cells(i + 1, 8).Value = Val(DataGridView1(7, i).Value)
+                                ws.Cells(i + 1, 8).Style.Numberformat.Format = "0.00"
+                            Else
+                                ws.Cells(i + 1, 8).Value = DataGridView1(7, i).Value.ToString
+                            End If
+                        End If
+                    Next
+                    ws.Cells.AutoFitColumns()
+
+                    ' The check looks for "xlsx" anywhere in the path. If it is absent, ".xlsx" is
+                    ' appended, so "stmt.xls" is saved as "stmt.xls.xlsx".
+                    If sflg.FileName.Contains("xlsx") Then
+                        Dim savefile1 As FileInfo = New FileInfo(sflg.FileName)
+                        epk.SaveAs(savefile1)
+                        MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
+                    Else
+                        Dim savefile1 As FileInfo = New FileInfo(sflg.FileName & ".xlsx")
+                        epk.SaveAs(savefile1)
+                        MsgBox("Data Exported Successfully", MsgBoxStyle.Information)
+                    End If
+                Else
+                    MsgBox("No File Name Selected", MsgBoxStyle.OkOnly)
+                End If
+            End If
         End Using
 
     End Sub
