@@ -211,9 +211,8 @@ Partial Public Class tech
                             ElseIf rcbc("TestCode") = "ALARMS" Then
                             ElseIf Trim(rcbc("TestCode")) = "ESR" Then
                                 ' The value goes through Val, so an empty or non-numeric value
-                                ' counts as 0. An ESR of 0, or no
-                                ' ESR row at all, hides the row and drops "WITH ESR" from the
-                                ' title.
+                                ' counts as 0. An ESR of 0, or no ESR row at all, hides the row
+                                ' and drops "WITH ESR" from the title.
                                 ESROK = Val(Trim(rcbc("Value")))
                                 If ESROK <> 0 Then
                                     gfx.DrawString(Trim(rcbc("TestName")), PdfFont7b, Brushes.Black, 40, Yfont)
@@ -429,8 +428,7 @@ Partial Public Class tech
 
                 Catch myerror As MySqlException
                     ' Only MySqlException is handled here. Retry builds the report again; Cancel
-                    ' leaves out the CBC section while the grid rows
-                    ' are still printed.
+                    ' leaves out the CBC section while the grid rows are still printed.
                     If MessageBox.Show("Cannot connect to database: " & myerror.Message, "Error Connection", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation) = DialogResult.Retry Then
                         PdfReport(SaveOnly)
                         Exit Sub
