@@ -354,7 +354,7 @@ Public Class FrmCBC
     ''' </summary>
     Private Sub UpdateDifferential()
         Dim nLY0, nMO0, nNE0, nEO0, nBA0, nTOT, nNE2 As Double
-        Dim nIndex As Integer
+        Dim nIndex As Integer = -1
         For Each row In DGW1.Rows
             If row.cells(3).value = "LYM%" Then
                 nLY0 = row.cells(1).value
@@ -376,7 +376,8 @@ Public Class FrmCBC
         ' Adding MONO 5 gives 103, so MXD% becomes 100 - 30 - 60 - 5 = 5.0.
         nTOT = nLY0 + nMO0 + nNE0 + nEO0 + nBA0 + nNE2
 
-        ' A total of exactly 100 leaves the grid untouched.
+        ' A total of exactly 100, or a grid with no MXD% row, leaves the grid untouched.
+        If nIndex = -1 Then Exit Sub
         If Val(nTOT) > 100 Then 'minus mo0
             DGW1.Rows(nIndex).Cells(1).Value = Format((100 - nLY0 - nNE0 - nEO0 - nBA0 - nNE2), "0.0")
         ElseIf Val(nTOT) < 100 Then 'plus mo0

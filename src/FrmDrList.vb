@@ -267,6 +267,8 @@ Public Class FrmDrList
     ''' empty string or 0, and only database errors are caught here.
     ''' </summary>
     Private Sub BtnSave_Click_1(sender As System.Object, e As System.EventArgs) Handles BtnSave.Click
+        ' Nothing was loaded when the load could not reach the database.
+        If da Is Nothing Then Exit Sub
         Try
             Dim r As DataRow
             Dim c As DataColumn
@@ -274,7 +276,8 @@ Public Class FrmDrList
             DGW1.EndEdit()
             Me.BindingContext(DT).EndCurrentEdit()
 
-            For Each r In DT.Rows
+            ' Select() leaves out the rows deleted in the grid, whose fields can't be read.
+            For Each r In DT.Select()
                 For Each c In DT.Columns
                     If r.IsNull(c) Then
                         If (c.DataType Is Type.GetType("System.String")) Then

@@ -100,6 +100,8 @@ Public Class FrmLabSettings
     ''' Writes all pending grid edits for the loaded rows back to the Client table.
     ''' </summary>
     Private Sub BtnSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        ' Nothing was loaded when the load could not reach the database.
+        If da Is Nothing Then Exit Sub
         Try
 
             'DO NOT forget to End Current Edit on DATA DATA!!!
@@ -142,10 +144,10 @@ Public Class FrmLabSettings
         ' Any error, such as no current row or bytes that are not a valid image, skips that line
         ' and leaves the previous preview in place.
         On Error Resume Next
-        ' Uses the grid row index as the DataTable row index, which holds only while grid rows
-        ' stay in DataTable order.
-        If IsDBNull(DT.Rows(DGW1.CurrentRow.Index)("Header")) = False Then
-            Dim Yourby() As Byte = DT.Rows(DGW1.CurrentRow.Index)("Header")
+        ' Reads the row bound to the grid row, so a grid sorted by a column header still shows
+        ' that row's images.
+        If IsDBNull(DGW1.CurrentRow.DataBoundItem("Header")) = False Then
+            Dim Yourby() As Byte = DGW1.CurrentRow.DataBoundItem("Header")
             Dim strm As New IO.MemoryStream(Yourby)
             PicHeader.Image = Image.FromStream(strm)
             PicHeader.SizeMode = PictureBoxSizeMode.StretchImage
@@ -153,8 +155,8 @@ Public Class FrmLabSettings
         Else
             PicHeader.Image = Nothing
         End If
-        If IsDBNull(DT.Rows(DGW1.CurrentRow.Index)("Footer")) = False Then
-            Dim Yourby() As Byte = DT.Rows(DGW1.CurrentRow.Index)("Footer")
+        If IsDBNull(DGW1.CurrentRow.DataBoundItem("Footer")) = False Then
+            Dim Yourby() As Byte = DGW1.CurrentRow.DataBoundItem("Footer")
             Dim strm As New IO.MemoryStream(Yourby)
             PicFooter.Image = Image.FromStream(strm)
             PicFooter.SizeMode = PictureBoxSizeMode.StretchImage
@@ -172,6 +174,8 @@ Public Class FrmLabSettings
     ''' Stores a chosen JPEG as the Header of the current row, then reloads the grid.
     ''' </summary>
     Private Sub btnAddHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddHeader.Click
+        ' Grid edits not yet saved are offered for saving first, as the reload below drops them.
+        If dataChanged AndAlso MsgBox("Do You Want To Save The Changes ?", MsgBoxStyle.YesNo) = vbYes Then BtnSave_Click_1(sender, e)
         ' Unlike the SELECT, the image bytes and ID go in as parameters.
         Query = "UPDATE `" & mdiform.ClientID & "`.`Client` SET `Header`= @Picture WHERE `ID` = @ID;"
         Try
@@ -217,7 +221,7 @@ Public Class FrmLabSettings
         DT = New DataTable
         DT.Clear()
         ' This reload repeats the Load query and column setup; any grid edits not yet saved are
-        ' dropped by DT.Clear.
+        ' dropped by DT.Clear unless they were saved at the start.
         da = Nothing
         DT.Columns.Clear()
         DGW1.DataSource = Nothing
@@ -268,6 +272,7 @@ Public Class FrmLabSettings
     ''' Sets the Header of the current row to NULL, then reloads the grid.
     ''' </summary>
     Private Sub BtnRemoveHeader_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRemoveHeader.Click
+        If dataChanged AndAlso MsgBox("Do You Want To Save The Changes ?", MsgBoxStyle.YesNo) = vbYes Then BtnSave_Click_1(sender, e)
         Query = "UPDATE `" & mdiform.ClientID & "`.`Client` SET `Header`=Null WHERE `ID` = @ID;"
 
         Try
@@ -337,6 +342,7 @@ Public Class FrmLabSettings
     ''' Same flow as btnAddHeader_Click, writing the Footer column instead.
     ''' </summary>
     Private Sub btnAddFooter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddFooter.Click
+        If dataChanged AndAlso MsgBox("Do You Want To Save The Changes ?", MsgBoxStyle.YesNo) = vbYes Then BtnSave_Click_1(sender, e)
         Query = "UPDATE `" & mdiform.ClientID & "`.`Client` SET `Footer`= @Picture WHERE `ID` = @ID;"
         Try
             cn.Open()
@@ -423,6 +429,7 @@ Public Class FrmLabSettings
     ''' Sets the Footer of the current row to NULL, then reloads the grid.
     ''' </summary>
     Private Sub BtnRemoveFooter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRemoveFooter.Click
+        If dataChanged AndAlso MsgBox("Do You Want To Save The Changes ?", MsgBoxStyle.YesNo) = vbYes Then BtnSave_Click_1(sender, e)
         Query = "UPDATE `" & mdiform.ClientID & "`.`Client` SET `Footer`=Null WHERE `ID` = @ID;"
         Try
             cn.Open()

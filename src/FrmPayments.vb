@@ -326,7 +326,7 @@ Public Class FrmPayments
         DtpDate.Value = Now.Date
         txtDesc.Text = ""
         cboType.Text = ""
-        ' The amount resets to "0.00", so the non-empty check in BtnSave_Click passes until the
+        ' The amount resets to "0.00", so the number check in BtnSave_Click passes until the
         ' user clears it.
         TxtAmount.Text = "0.00"
         BtnSave.Text = "&SAVE"
@@ -334,7 +334,7 @@ Public Class FrmPayments
     End Sub
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
-        If cboParty.Text <> "" And TxtAmount.Text <> "" And cboType.Text <> "" Then
+        If cboParty.Text <> "" And IsNumeric(TxtAmount.Text) And cboType.Text <> "" Then
             ' BtnSave.Text is the form's mode flag. "&SAVE" inserts a new voucher, and any other
             ' text updates the row whose id is in TxtId.
             If BtnSave.Text = "&SAVE" Then
@@ -519,8 +519,8 @@ Public Class FrmPayments
             Next
         Next
         ' The PDF goes to the Desktop. Its name is built from the party and DtpDate, not from
-        ' today's date.
-        savefname = My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & cboParty.Text & "-" & Format(DtpDate.Value, "dd-MMMyyyy") & ".pdf"
+        ' today's date. Characters a file name can't hold, such as the "/" of "M/S", become "-".
+        savefname = My.Computer.FileSystem.SpecialDirectories.Desktop & "\" & String.Join("-", cboParty.Text.Split(System.IO.Path.GetInvalidFileNameChars())) & "-" & Format(DtpDate.Value, "dd-MMMyyyy") & ".pdf"
         document.Save(savefname)
         MsgBox("File Saved to - " & My.Computer.FileSystem.SpecialDirectories.Desktop)
     End Sub
@@ -531,8 +531,8 @@ Public Class FrmPayments
         pck.Workbook.Properties.Title = "EXPORTED Numbers"
         pck.Workbook.Properties.Subject = "NORTHWIND SYSTEMS"
         pck.Workbook.Properties.Created = DateTime.Now
-        ' The worksheet takes the party's name.
-        Dim ws As ExcelWorksheet = pck.Workbook.Worksheets.Add(cboParty.Text)
+        ' The worksheet takes the party's name, or the PDF's title word when no party is entered.
+        Dim ws As ExcelWorksheet = pck.Workbook.Worksheets.Add(If(Trim(cboParty.Text) = "", "STATEMENT", cboParty.Text))
 
 
         Dim save As New System.Windows.Forms.SaveFileDialog()
@@ -571,10 +571,10 @@ Public Class FrmPayments
                         ws.Cells(x + 1, 1).Value = DataGridView1.Item(0, x - 1).Value.ToString
                     End If
                     If Not IsNothing(DataGridView1.Item(1, x - 1).Value) Then
-                        ' Only text containing ".00" becomes a number. For example, "1,234.00" has
-                        ' its commas removed, is read by Val as 1234, and is shown with format
-                        ' 0.00. Any other text is copied as it is.
-                        If DataGridView1.Item(1, x - 1).Value.ToString.Contains(".00") Then
+                        ' Only text ending in a point and two digits becomes a number. For example,
+                        ' "1,234.50" has its commas removed, is read by Val as 1234.5, and is shown
+                        ' with format 0.00. Any other text is copied as it is.
+                        If DataGridView1.Item(1, x - 1).Value.ToString Like "*.##" Then
                             ws.Cells(x + 1, 2).Value = Val(DataGridView1.Item(1, x - 1).Value.Replace(",", ""))
                             ws.Cells(x + 1, 2).Style.Numberformat.Format = "0.00"
                         Else
@@ -583,7 +583,7 @@ Public Class FrmPayments
                     End If
 
                     If Not IsNothing(DataGridView1.Item(2, x - 1).Value) Then
-                        If DataGridView1.Item(2, x - 1).Value.ToString.Contains(".00") Then
+                        If DataGridView1.Item(2, x - 1).Value.ToString Like "*.##" Then
                             ws.Cells(x + 1, 3).Value = Val(DataGridView1.Item(2, x - 1).Value.Replace(",", ""))
                             ws.Cells(x + 1, 3).Style.Numberformat.Format = "0.00"
                         Else
@@ -592,7 +592,7 @@ Public Class FrmPayments
                     End If
 
                     If Not IsNothing(DataGridView1.Item(3, x - 1).Value) Then
-                        If DataGridView1.Item(3, x - 1).Value.ToString.Contains(".00") Then
+                        If DataGridView1.Item(3, x - 1).Value.ToString Like "*.##" Then
                             ws.Cells(x + 1, 4).Value = Val(DataGridView1.Item(3, x - 1).Value.Replace(",", ""))
                             ws.Cells(x + 1, 4).Style.Numberformat.Format = "0.00"
                         Else
@@ -601,7 +601,7 @@ Public Class FrmPayments
                     End If
 
                     If Not IsNothing(DataGridView1.Item(4, x - 1).Value) Then
-                        If DataGridView1.Item(4, x - 1).Value.ToString.Contains(".00") Then
+                        If DataGridView1.Item(4, x - 1).Value.ToString Like "*.##" Then
                             ws.Cells(x + 1, 5).Value = Val(DataGridView1.Item(4, x - 1).Value.Replace(",", ""))
                             ws.Cells(x + 1, 5).Style.Numberformat.Format = "0.00"
                         Else

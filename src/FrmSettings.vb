@@ -48,6 +48,8 @@ Public Class FrmSettings
     End Sub
 
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        ' Nothing was loaded when the load could not reach the database.
+        If da Is Nothing Then Exit Sub
         Try
             DGW1.EndEdit()
             da.Update(DT)

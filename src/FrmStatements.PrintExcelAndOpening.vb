@@ -218,9 +218,9 @@ Partial Public Class FrmStatements
                             ws.Cells(i + 1, 1).Value = DataGridView1(0, i).Value.ToString
                         End If
                         If Not IsNothing(DataGridView1(1, i).Value) Then
-                            ' Only text containing ".00" is written as a number with a 0.00 format, so
-                            ' "45.00" becomes 45. Values such as "12.50" stay text.
-                            If DataGridView1(1, i).Value.ToString.Contains(".00") Then
+                            ' Only text ending in a point and two digits is written as a number with a
+                            ' 0.00 format, so "45.00" becomes 45 and "12.50" 12.5.
+                            If DataGridView1(1, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 2).Value = Val(DataGridView1(1, i).Value)
                                 ws.Cells(i + 1, 2).Style.Numberformat.Format = "0.00"
                             Else
@@ -228,7 +228,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(2, i).Value) Then
-                            If DataGridView1(2, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(2, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 3).Value = Val(DataGridView1(2, i).Value)
                                 ws.Cells(i + 1, 3).Style.Numberformat.Format = "0.00"
                             Else
@@ -236,7 +236,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(3, i).Value) Then
-                            If DataGridView1(3, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(3, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 4).Value = Val(DataGridView1(3, i).Value)
                                 ws.Cells(i + 1, 4).Style.Numberformat.Format = "0.00"
                             Else
@@ -244,7 +244,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(4, i).Value) Then
-                            If DataGridView1(4, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(4, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 5).Value = Val(DataGridView1(4, i).Value)
                                 ws.Cells(i + 1, 5).Style.Numberformat.Format = "0.00"
                             Else
@@ -252,7 +252,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(5, i).Value) Then
-                            If DataGridView1(5, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(5, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 6).Value = Val(DataGridView1(5, i).Value)
                                 ws.Cells(i + 1, 6).Style.Numberformat.Format = "0.00"
                             Else
@@ -260,7 +260,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(6, i).Value) Then
-                            If DataGridView1(6, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(6, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 7).Value = Val(DataGridView1(6, i).Value)
                                 ws.Cells(i + 1, 7).Style.Numberformat.Format = "0.00"
                             Else
@@ -268,7 +268,7 @@ Partial Public Class FrmStatements
                             End If
                         End If
                         If Not IsNothing(DataGridView1(7, i).Value) Then
-                            If DataGridView1(7, i).Value.ToString.Contains(".00") Then
+                            If DataGridView1(7, i).Value.ToString Like "*.##" Then
                                 ws.Cells(i + 1, 8).Value = Val(DataGridView1(7, i).Value)
                                 ws.Cells(i + 1, 8).Style.Numberformat.Format = "0.00"
                             Else

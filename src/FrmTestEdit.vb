@@ -106,13 +106,16 @@ Public Class FrmTestEdit
   
     
     Private Sub BtnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnSave.Click
+        ' Nothing was loaded when the load could not reach the database.
+        If da Is Nothing Then Exit Sub
         Try
             DGW1.EndEdit()
             Me.BindingContext(DT).EndCurrentEdit()
 
             ' NULL cells are written as "" for string columns and 0 for all others before saving,
             ' so the database gets empty or zero values instead of NULL.
-            For Each row As DataRow In DT.Rows
+            ' Select() leaves out the rows deleted in the grid, whose fields can't be read.
+            For Each row As DataRow In DT.Select()
                 For Each column As DataColumn In DT.Columns
                     If row.IsNull(column) Then
                         If column.DataType = Type.GetType("System.String") Then

@@ -134,6 +134,8 @@ Public Class FrmUsers
     End Sub
    
     Private Sub BtnSave_Click(sender As System.Object, e As System.EventArgs) Handles BtnSave.Click
+        ' Nothing was loaded when the load could not reach the database.
+        If da Is Nothing Then Exit Sub
         Try
             DGW1.EndEdit()
             Me.BindingContext(DT).EndCurrentEdit()

@@ -4,6 +4,8 @@
 ''' the grand total, so no running sum is kept between events.
 ''' </summary>
 Public Class NoteCount
+    ' The group separator of the regional settings, which FormatNumber writes into the line boxes.
+    Private ReadOnly GroupSeparator As String = Globalization.NumberFormatInfo.CurrentInfo.NumberGroupSeparator
 
     Private Sub TxtOne_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtOne.TextChanged
         ' The multiplier is read from the label's Text, not from a constant, so relabelling a
@@ -11,60 +13,61 @@ Public Class NoteCount
         ' an empty box, so clearing a count shows "0.00". For example, "3" times Label12 "1" gives
         ' "3.00".
         Txt1.Text = FormatNumber(Val(TxtOne.Text.Replace(",", "")) * Val(Label12.Text.Replace(",", "")), 2)
-        ' The total is rebuilt from all ten line boxes each time. Each one has its commas stripped
-        ' first, because FormatNumber may write a group separator and Val stops at the first
-        ' comma. For example, "6,000.00" would read as 6 without the Replace.
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        ' The total is rebuilt from all ten line boxes each time. Each one has its group separators
+        ' stripped first, because FormatNumber may write one and Val stops at the first comma.
+        ' For example, "6,000.00" would read as 6 without the Replace. Where the decimal mark is a
+        ' comma, Val stops there, which leaves the whole amount, as line values have no fraction.
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtTwo_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTwo.TextChanged
         Txt2.Text = FormatNumber(Val(TxtTwo.Text.Replace(",", "")) * Val(Label11.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtFive_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtFive.TextChanged
         Txt5.Text = FormatNumber(Val(TxtFive.Text.Replace(",", "")) * Val(Label5.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtTen_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTen.TextChanged
         Txt10.Text = FormatNumber(Val(TxtTen.Text.Replace(",", "")) * Val(Label1.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtTwenty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTwenty.TextChanged
         ' Label3, not Label2, holds "20". Designer names are out of order, so check the label's
         ' Text when copying a handler.
         Txt20.Text = FormatNumber(Val(TxtTwenty.Text.Replace(",", "")) * Val(Label3.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtFifty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtFifty.TextChanged
         ' Label2 holds "50".
         Txt50.Text = FormatNumber(Val(TxtFifty.Text.Replace(",", "")) * Val(Label2.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtHundred_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtHundred.TextChanged
         Txt100.Text = FormatNumber(Val(TxtHundred.Text.Replace(",", "")) * Val(Label4.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtTwoHundrd_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTwoHundrd.TextChanged
         Txt200.Text = FormatNumber(Val(TxtTwoHundrd.Text.Replace(",", "")) * Val(Label6.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtFiveHundrd_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtFiveHundrd.TextChanged
         Txt500.Text = FormatNumber(Val(TxtFiveHundrd.Text.Replace(",", "")) * Val(Label7.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
 
     Private Sub TxtTwoThousnd_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtTwoThousnd.TextChanged
         ' For example, a count of 3 times 2000 gives 6000, displayed as "6,000.00". The total
-        ' handler strips that comma before adding it back in.
+        ' handler strips that separator before adding it back in.
         Txt2000.Text = FormatNumber(Val(TxtTwoThousnd.Text.Replace(",", "")) * Val(Label8.Text.Replace(",", "")), 2)
-        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(",", "")) + Val(Txt2.Text.Replace(",", "")) + Val(Txt5.Text.Replace(",", "")) + Val(Txt10.Text.Replace(",", "")) + Val(Txt20.Text.Replace(",", "")) + Val(Txt50.Text.Replace(",", "")) + Val(Txt100.Text.Replace(",", "")) + Val(Txt200.Text.Replace(",", "")) + Val(Txt500.Text.Replace(",", "")) + Val(Txt2000.Text.Replace(",", "")), 2)
+        TxtTotal.Text = FormatNumber(Val(Txt1.Text.Replace(GroupSeparator, "")) + Val(Txt2.Text.Replace(GroupSeparator, "")) + Val(Txt5.Text.Replace(GroupSeparator, "")) + Val(Txt10.Text.Replace(GroupSeparator, "")) + Val(Txt20.Text.Replace(GroupSeparator, "")) + Val(Txt50.Text.Replace(GroupSeparator, "")) + Val(Txt100.Text.Replace(GroupSeparator, "")) + Val(Txt200.Text.Replace(GroupSeparator, "")) + Val(Txt500.Text.Replace(GroupSeparator, "")) + Val(Txt2000.Text.Replace(GroupSeparator, "")), 2)
     End Sub
     ''' <summary>
     ''' Enter moves through the counts in the order One, Two, Five, Ten and upward. This chain is

@@ -81,6 +81,8 @@ Public Class TestGroup
     ''' repeated clicks keep moving it.
     ''' </summary>
     Private Sub BtnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnUp.Click
+        ' An empty member list has no current row to move.
+        If DgwTestList.CurrentRow Is Nothing Then Exit Sub
         Dim CRow As Integer
         CRow = DgwTestList.CurrentRow.Index
         Dim TmpRow As DataGridViewRow
@@ -94,6 +96,8 @@ Public Class TestGroup
     End Sub
 
     Private Sub BtnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDown.Click
+        ' An empty member list has no current row to move.
+        If DgwTestList.CurrentRow Is Nothing Then Exit Sub
         Dim CRow As Integer
         CRow = DgwTestList.CurrentRow.Index
         Dim TmpRow As DataGridViewRow
@@ -146,7 +150,7 @@ Public Class TestGroup
             read = cmd.ExecuteReader
             If read.HasRows Then
                 Do While read.Read
-                    raw = {Trim(read.Item("TestID")), Trim(read.Item("NAME")), Trim(read.Item("Section")), Trim(read.Item("TestCode")), "TEST"}
+                    raw = {Trim(read.Item("TestID")), Trim(read.Item("NAME")), Trim(read.Item("Section") & ""), Trim(read.Item("TestCode")), "TEST"}
                     DgwTests.Rows.Add(raw)
                 Loop
             Else

@@ -72,6 +72,13 @@ Public Class MasterDataTests
         grid.EndEdit()
     End Sub
 
+    ' Selects a row and presses the Delete key in the grid.
+    Private Shared Sub DeleteKey(ByVal grid As DataGridView, ByVal row As Integer)
+        grid.CurrentCell = grid.Rows(row).Cells(1)
+        grid.Rows(row).Selected = True
+        Key(grid, Keys.Delete)
+    End Sub
+
     ' Clicks into a row's second cell.
     Private Shared Sub Enter(ByVal grid As DataGridView, ByVal row As Integer)
         grid.CurrentCell = Nothing
@@ -127,6 +134,13 @@ Public Class MasterDataTests
         Run(Sub() f.BtnAddGroup.PerformClick())
         Assert.Equal("BIOCHEMISTRY", Scalar("SELECT Section FROM scanning.testgroup WHERE GroupName='MD Lipid Profile' AND GroupCode='MDLIPID';"))
         Assert.True(Run(Function() RowOf(f.DGW1, 1, "MD Lipid Profile")) >= 0)
+        ' Up and Down on its empty member list do nothing.
+        Run(Sub()
+                f.DGW1.CurrentCell = f.DGW1.Rows(RowOf(f.DGW1, 1, "MD Lipid Profile")).Cells(1)
+                Assert.Equal(0, f.DgwTestList.Rows.Count)
+                f.BtnUp.PerformClick()
+                f.BtnDown.PerformClick()
+            End Sub)
         Close(f)
         ' Patient entry's search lists it as a group.
         Dim offered = Run(Function()
@@ -303,6 +317,13 @@ Public Class MasterDataTests
         Assert.Equal("Data saved Successfully", LastMessage())
         Assert.Equal("Negative||", Scalar("SELECT CONCAT_WS('|', Value, Section, `Default`) FROM scanning.DefaultValues WHERE Test='MD Widal' AND Value<>'';"))
         Assert.Equal(2L, Scalar("SELECT COUNT(*) FROM scanning.DefaultValues WHERE Test='MD Widal';"))
+        ' A row deleted with the grid's Delete key goes on Save.
+        Run(Sub()
+                DeleteKey(f.DGW1, RowOf(f.DGW1, 1, "MD Widal"))
+                f.BtnSave.PerformClick()
+            End Sub)
+        Assert.Equal("Data saved Successfully", LastMessage())
+        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM scanning.DefaultValues WHERE Test='MD Widal';"))
         Close(f)
     End Sub
 
@@ -348,6 +369,12 @@ Public Class MasterDataTests
                 f.BtnDelete.PerformClick()
             End Sub)
         Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM scanning.TestDetails WHERE Name='MD Vitamin D';"))
+        Run(Sub()
+                DeleteKey(f.DGW1, RowOf(f.DGW1, 1, "MD Iron"))
+                f.BtnSave.PerformClick()
+            End Sub)
+        Assert.Equal("Data saved Successfully", LastMessage())
+        Assert.Equal(0L, Scalar("SELECT COUNT(*) FROM scanning.TestDetails WHERE Name='MD Iron';"))
         Close(f)
     End Sub
 
@@ -457,6 +484,7 @@ Public Class MasterDataTests
     <Fact>
     Public Sub LabSettings_EditsTheLabDetailsAndStoresHeaderAndFooterImages()
         Dim timing As String = CStr(Scalar("SELECT Timing FROM scanning.Client WHERE ID=1;"))
+        Exec("INSERT INTO scanning.Client (ID, NAME) VALUES (2, 'MD Second Lab');")
         Dim f = Open(Of FrmLabSettings)()
         Try
             Run(Sub()
@@ -465,8 +493,11 @@ Public Class MasterDataTests
                 End Sub)
             Assert.Equal("Data saved Successfully", LastMessage())
             Assert.Equal("MD Timing: 6 AM to 9 PM", Scalar("SELECT Timing FROM scanning.Client WHERE ID=1;"))
+            ' An edit not yet saved is saved, when the user says so, before an image is stored.
+            Run(Sub() Edit(f.DGW1, 0, 5, "MD Timing: 7 AM to 9 PM"))
             Answers(Jpeg("lh.jpg", Color.Red, 300, 60))
             Run(Sub() f.btnAddHeader.PerformClick())
+            Assert.Equal("MD Timing: 7 AM to 9 PM", Scalar("SELECT Timing FROM scanning.Client WHERE ID=1;"))
             Answers(Jpeg("lf.jpg", Color.Blue, 300, 40))
             Run(Sub() f.btnAddFooter.PerformClick())
             For Each col As String In {"Header", "Footer"}
@@ -474,13 +505,35 @@ Public Class MasterDataTests
                     Assert.Equal(300, img.Width)
                 End Using
             Next
-            Run(Sub() Enter(f.DGW1, 0))
+            ' Sorted by a column header, the grid still previews the selected lab's images.
+            Run(Sub()
+                    f.DGW1.Sort(f.DGW1.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                    Enter(f.DGW1, 1)
+                End Sub)
             Assert.Equal(New Size(300, 40), Run(Function() f.PicFooter.Image.Size))
             Run(Sub() f.BtnRemoveHeader.PerformClick())
             Assert.IsType(Of DBNull)(Scalar("SELECT Header FROM scanning.Client WHERE ID=1;"))
             Close(f)
         Finally
             Exec("UPDATE scanning.Client SET Timing=@p0, Header=NULL, Footer=NULL WHERE ID=1;", timing)
+            Exec("DELETE FROM scanning.Client WHERE ID=2;")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Save_AfterALoadThatCouldNotReachTheDatabaseDoesNothing()
+        Dim m As mdiform = Run(Function() jalmeTo.My.MyProject.Forms.mdiform)
+        Run(Sub() If Not m.Visible Then m.Show())
+        Dim port As String = Run(Function() m.MySQLPort)
+        Run(Sub() m.MySQLPort = "1")
+        Try
+            For Each f As Form In New Form() {Open(Of FrmLabSettings)(), Open(Of FrmDrList)("Doctors"), Open(Of FrmTestEdit)(), Open(Of FrmSettings)(), Open(Of FrmUsers)()}
+                Assert.StartsWith("Cannot connect to database", LastMessage())
+                Run(Sub() CType(f.Controls.Find("BtnSave", True)(0), Button).PerformClick())
+                Close(f)
+            Next
+        Finally
+            Run(Sub() m.MySQLPort = port)
         End Try
     End Sub
 

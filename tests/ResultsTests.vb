@@ -371,7 +371,11 @@ Public Class ResultsTests
                 Assert.Contains("CBC Values Saved", Messages)
                 Assert.Equal(3, cbc.DGW1.Rows.Count)
                 Assert.True(t.BtnApprove.Enabled)
+                ' A sample with no MXD% row is saved as it stands.
+                cbc.TxtBill.Text = bill
+                cbc.BtnSave.PerformClick()
             End Sub)
+        Assert.Equal("14.1", Scalar("SELECT t.Value FROM sysmex.tests t JOIN sysmex.sample s ON t.SID=s.ID WHERE s.SID=@p0 AND t.TestCode='HGB ';", bill))
         Assert.Equal(other, Scalar("SELECT SID FROM sysmex.sample WHERE ID=@p0;", order))
         Assert.Equal("2", Scalar("SELECT Status FROM scanning.Bill WHERE BillNo=@p0;", other))
     End Sub

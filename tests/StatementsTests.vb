@@ -269,6 +269,20 @@ Public Class StatementsTests
             Assert.Equal("Dr Rao", ws.Cells(3, 3).Value)
             Assert.Equal(1500.0, ws.Cells(5, 5).Value)
         End Using
+        ' An amount with paise is a number in the sheet too.
+        Exec("INSERT INTO scanning.bill (BillNo, `Date`, cID, Doctor, Amount, Discount, Status) VALUES (900009,'2020-03-02 09:00',990001,'Dr Rao',250.50,0,'0');")
+        File.Delete(xlsx)
+        SaveAs(xlsx)
+        Run(Sub()
+                f.DtpToDate.Value = New Date(2020, 3, 2)
+                f.DtpFromDate.Value = New Date(2020, 3, 2)
+                Click(f.BtnView)
+                Click(f.btnXL)
+            End Sub)
+        Pump()
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            Assert.Equal(250.5, p.Workbook.Worksheets(1).Cells(3, 5).Value)
+        End Using
         Close(f)
     End Sub
 
@@ -301,15 +315,32 @@ Public Class StatementsTests
                         End Function)
         Assert.Equal("1,420.00", total)
         Close(f)
+        ' Under regional settings with a decimal comma the total is the same.
+        total = Run(Function()
+                        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                        Try
+                            Using n As New NoteCount()
+                                n.TxtFiveHundrd.Text = "2"
+                                n.TxtHundred.Text = "4"
+                                n.TxtTwenty.Text = "1"
+                                Return n.TxtTotal.Text
+                            End Using
+                        Finally
+                            Threading.Thread.CurrentThread.CurrentCulture = culture
+                        End Try
+                    End Function)
+        Assert.Equal("1.420,00", total)
     End Sub
 
-    ' FrmPayments: a supplier with an opening of 1000 (Cr) and a purchase of 2000 today.
+    ' FrmPayments: a supplier with an opening of 1000 (Cr) and a purchase of 2000 today. The "/" is the one
+    ' of "M/S", which a file or sheet name can't hold.
     Private Shared Function Payments() As FrmPayments
-        Exec("DELETE FROM scanning.Suppliers WHERE Name='Acme Labs';")
-        Exec("DELETE FROM scanning.mpurchase WHERE PartyName='Acme Labs';")
-        Exec("DELETE FROM scanning.payments WHERE PartyName='Acme Labs';")
-        Exec("INSERT INTO scanning.Suppliers (Name, OPBalance, CrDr) VALUES ('Acme Labs',1000,'Cr');")
-        Exec("INSERT INTO scanning.mpurchase (Invoice, `Date`, PartyName, Total) VALUES ('INV-7',@p0,'Acme Labs',2000);", Now.Date)
+        Exec("DELETE FROM scanning.Suppliers WHERE Name='M/S Acme Labs';")
+        Exec("DELETE FROM scanning.mpurchase WHERE PartyName='M/S Acme Labs';")
+        Exec("DELETE FROM scanning.payments WHERE PartyName='M/S Acme Labs';")
+        Exec("INSERT INTO scanning.Suppliers (Name, OPBalance, CrDr) VALUES ('M/S Acme Labs',1000,'Cr');")
+        Exec("INSERT INTO scanning.mpurchase (Invoice, `Date`, PartyName, Total) VALUES ('INV-7',@p0,'M/S Acme Labs',2000);", Now.Date)
         ClearMessages()
         Return Run(Function()
                        Main(1)
@@ -321,7 +352,7 @@ Public Class StatementsTests
 
     Private Shared Function SavePayment(ByVal f As FrmPayments, ByVal amount As String) As String
         Run(Sub()
-                f.cboParty.Text = "Acme Labs"
+                f.cboParty.Text = "M/S Acme Labs"
                 f.cboType.Text = "Reagents"
                 f.TxtAmount.Text = amount
                 Click(f.BtnSave)
@@ -332,12 +363,13 @@ Public Class StatementsTests
     <Fact>
     Public Sub PaymentIsSavedThenUpdated()
         Dim f = Payments()
+        Assert.Equal("Please Enter Correct Data", SavePayment(f, "abc"))
         Assert.Equal("Data Saved", SavePayment(f, "300"))
         Dim id = Run(Function() f.TxtId.Text)
         Assert.Equal("&UPDATE", Run(Function() f.BtnSave.Text))
         SavePayment(f, "350")
         Assert.Equal(350D, CDec(Scalar("SELECT Amount FROM scanning.payments WHERE ID=@p0;", id)))
-        Assert.Equal(1L, CLng(Scalar("SELECT count(*) FROM scanning.payments WHERE PartyName='Acme Labs';")))
+        Assert.Equal(1L, CLng(Scalar("SELECT count(*) FROM scanning.payments WHERE PartyName='M/S Acme Labs';")))
         Close(f)
     End Sub
 
@@ -356,7 +388,7 @@ Public Class StatementsTests
     Public Sub LedgerOpensOnItsRangesStart_AndShortCancelledRowsSitUnderTheirHeadings()
         Dim f = Payments()
         Dim rows = Run(Function()
-                           f.cboParty.Text = "Acme Labs"
+                           f.cboParty.Text = "M/S Acme Labs"
                            Return f.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).ToList()
                        End Function)
         ' The range starts on the 31 March before this April-to-March year; the opening row carries that date.
@@ -380,15 +412,15 @@ Public Class StatementsTests
                             f.DataGridView2.GetType().GetMethod("OnCellMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView2, {New DataGridViewCellMouseEventArgs(0, row.Index, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
                             Return {f.TxtId.Text, f.cboParty.Text, f.TxtAmount.Text, f.BtnSave.Text, CStr(f.DataGridView2.Visible)}
                         End Function)
-        Assert.Equal({id, "Acme Labs", "300.00", "&UPDATE", "False"}, shown)
+        Assert.Equal({id, "M/S Acme Labs", "300.00", "&UPDATE", "False"}, shown)
         Close(f)
     End Sub
 
     <Fact>
     Public Sub PaymentLedgerExportsToPdfAndExcel()
         Dim f = Payments()
-        SavePayment(f, "300")
-        Dim pdf = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "Acme Labs-" & Format(Now.Date, "dd-MMMyyyy") & ".pdf")
+        SavePayment(f, "300.50")
+        Dim pdf = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Desktop), "M-S Acme Labs-" & Format(Now.Date, "dd-MMMyyyy") & ".pdf")
         Dim xlsx = Path.Combine(Path.GetTempPath(), "acme-ledger.xlsx")
         File.Delete(pdf) : File.Delete(xlsx)
         Directory.CreateDirectory(Path.GetDirectoryName(pdf))
@@ -400,9 +432,19 @@ Public Class StatementsTests
         Assert.Equal("Data Exported Successfully", LastMessage())
         Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
             Dim ws = p.Workbook.Worksheets(1)
-            Assert.Equal("Acme Labs", ws.Name)
+            Assert.Equal("M S Acme Labs", ws.Name)
             Assert.Equal("Balance", ws.Cells(ws.Dimension.End.Row, 3).Value)
-            Assert.Equal(700.0, ws.Cells(ws.Dimension.End.Row, 5).Value)
+            Assert.Equal(699.5, ws.Cells(ws.Dimension.End.Row, 5).Value)
+        End Using
+        ' With no party entered the sheet takes the statement's title.
+        Run(Sub() f.cboParty.Text = "")
+        File.Delete(xlsx)
+        SaveAs(xlsx)
+        Run(Sub() Click(f.btnXL))
+        Pump()
+        Assert.Equal("Data Exported Successfully", LastMessage())
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            Assert.Equal("STATEMENT", p.Workbook.Worksheets(1).Name)
         End Using
         Close(f)
     End Sub
